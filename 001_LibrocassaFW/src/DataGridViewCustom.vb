@@ -1,0 +1,564 @@
+Imports System.IO
+Imports System.Data.OleDb
+
+Public Class DataGridViewCustom
+    Inherits DataGridView
+
+    Private _cellValueOnEnter As Object = Nothing
+    Public ReadOnly Property CellValueOnEnter() As Object
+        Get
+            Return _cellValueOnEnter
+        End Get
+    End Property
+
+#Region "Class level constructor"
+
+    Public Sub New()
+        MyBase.New()
+
+        ' DoubleBuffered is protected, so it can only be set from a subclass like this one. It
+        ' reduces redraw flicker.
+        Me.DoubleBuffered = True
+    End Sub
+
+#End Region
+
+#Region "Class level methods"
+
+#Region "Overload Methods"
+
+    Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean, ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
+        Try
+            SetCurrentCellAddressCore = MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+        Catch ex As Exception
+            ' Returning False tells the grid the current cell did not change, so a failed move is
+            ' treated as refused rather than raised.
+            SetCurrentCellAddressCore = False
+        End Try
+    End Function
+
+    Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
+
+        ' Modifier bits are masked off, so Shift+Enter or Ctrl+F3 take the same branches as the
+        ' plain keys.
+        Dim key As Keys = (keyData And Keys.KeyCode)
+
+        If key = Keys.Enter Then
+            ' Enter reaches this path while a cell is being edited. ProcessDataGridViewKey sends
+            ' it to the same handler when no cell is being edited.
+            Return ProcessRightKey(keyData)
+        ElseIf key = Keys.F3 Then
+            Dim cellValue As Object = Nothing
+
+            ' While the cell is dirty, Value still holds the committed value. EditedFormattedValue
+            ' holds what was typed, in its formatted form, which may not be the column's data
+            ' type.
+            If Me.IsCurrentCellDirty Then
+                cellValue = Me.CurrentCell.EditedFormattedValue
+            Else
+                cellValue = Me.CurrentCell.Value
+            End If
+
+            RaiseEvent KeyDownF3(Me, cellValue, Me.CurrentCell.ColumnIndex, Me.CurrentCell.RowIndex)
+
+            ' After F3, CellValueOnEnter reads Nothing until another cell is entered. The F4
+            ' branch does not clear it.
+            _cellValueOnEnter = Nothing
+
+            ' Handlers run before the grid's default processing, and the key is still passed on.
+            Return MyBase.ProcessDialogKey(keyData)
+        ElseIf key = Keys.F4 Then
+            Dim cellValue As Object = Nothing
+
+            If Me.IsCurrentCellDirty Then
+                cellValue = Me.CurrentCell.EditedFormattedValue
+            Else
+                cellValue = Me.CurrentCell.Value
+            End If
+
+            RaiseEvent KeyDownF4(Me, cellValue, Me.CurrentCell.ColumnIndex, Me.CurrentCell.RowIndex)
+
+            Return MyBase.ProcessDialogKey(keyData)
+        ElseIf key = Keys.F5 Then
+            Dim cellValue As Object = Nothing
+
+            If Me.IsCurrentCellDirty Then
+                cellValue = Me.CurrentCell.EditedFormattedValue
+            Else
+                cellValue = Me.CurrentCell.Value
+            End If
+
+            RaiseEvent KeyDownF4(Me, cellValue, Me.CurrentCell.ColumnIndex, Me.CurrentCell.RowIndex)
+
+            Return MyBase.ProcessDialogKey(keyData)
+        Else
+            Return MyBase.ProcessDialogKey(keyData)
+        End If
+
+    End Function
+
+    Protected Function ProcessRightKey(ByVal keyData As Keys) As Boolean
+        Try
+            Dim key As Keys = (keyData And Keys.KeyCode)
+
+            If key = Keys.Enter Then
+                Dim preRow As Integer = Me.CurrentCell.RowIndex
+                Dim cellColPos As Integer = Me.CurrentCell.ColumnIndex
+
+                Dim lastColumn As Integer = Me.ColumnCount - 1
+                ' codice nuovo per la gestione dell'ultima riceca 
+                If Me.Columns.Contains(_lastColumnNameOnKeyEnter) Then
+                    ' The last-column name is used only when it names an existing column.
+                    ' Otherwise the wrap happens after the grid's final column.
+                    lastColumn = Me.Columns(_lastColumnNameOnKeyEnter).Index
+                End If
+
+                ' The body runs at least once, so Enter always moves away from the current column
+                ' unless wrapping brings it back. For example, with LastColumnNameOnKeyEnter at
+                ' index 3 and the cell at column 3, row 2, the next cell is
+                ' FirstColumnNameOnKeyEnter's column (or column 0) on row 3. Hidden columns are
+                ' skipped.
+                Do
+                    cellColPos += 1
+                    ' Se qunado incrementato sono uscito allora va a datarow-
+                    If (cellColPos = lastColumn + 1) Then
+                        If _firstColumnNameOnKeyEnter <> "" Then
+                            If (Me.Columns.Contains(_firstColumnNameOnKeyEnter)) Then
+                                cellColPos = Me.Columns(_firstColumnNameOnKeyEnter).Index
+                            Else
+                                cellColPos = 0
+                            End If
+                        Else
+                            cellColPos = 0
+                        End If
+                        preRow += 1
+                        ' RowCount includes the new-row placeholder when users may add rows, so
+                        ' Enter can land on it before wrapping back to row 0.
+                        If (preRow = Me.RowCount) Then
+                            preRow = 0
+                        End If
+                    End If
+                    ' Finchè le condizioni non avvengono l'incremento continuo.
+                Loop While Not Columns(cellColPos).Visible
+
+                Me.CurrentCell = Me(cellColPos, preRow)
+
+                ProcessRightKey = True
+            Else
+                ProcessRightKey = MyBase.ProcessRightKey(keyData)
+            End If
+        Catch ex As Exception
+            ' Any failure, such as having no current cell, falls back to the grid's own
+            ' right-arrow handling.
+            Return MyBase.ProcessRightKey(keyData)
+        End Try
+    End Function
+
+#End Region
+
+
+#Region "Event Declarations"
+
+    Public Event DataTableDisaligned(ByVal sender As Object)
+
+    Public Event KeyDownF3(ByVal sender As Object, ByVal cellValue As Object, ByVal columnIndex As Integer, ByVal rowIndex As Integer)
+    Public Event KeyDownF4(ByVal sender As Object, ByVal cellValue As Object, ByVal columnIndex As Integer, ByVal rowIndex As Integer)
+    Public Event KeyDownF5(ByVal sender As Object, ByVal cellValue As Object, ByVal columnIndex As Integer, ByVal rowIndex As Integer)
+
+#End Region
+
+#Region "Class level variable's and property's"
+
+    Dim _dataGridViewCellTextProperty As DataGridViewCell = Nothing
+    Dim _firstColumnNameOnKeyEnter As String = ""
+    Dim _lastColumnNameOnKeyEnter As String = ""
+
+    Public Property FirstColumnNameOnKeyEnter() As String
+        Get
+            Return _firstColumnNameOnKeyEnter
+        End Get
+        Set(ByVal Value As String)
+            _firstColumnNameOnKeyEnter = Value
+        End Set
+    End Property
+
+    Public Property LastColumnNameOnKeyEnter() As String
+        Get
+            Return _lastColumnNameOnKeyEnter
+        End Get
+        Set(ByVal Value As String)
+            _lastColumnNameOnKeyEnter = Value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The Get records which cell it read. The Set writes only if that same cell is still current,
+    ''' so callers must read Text before assigning it.
+    ''' </summary>
+    Public Overloads Property Text() As String
+        Get
+            _dataGridViewCellTextProperty = Me.CurrentCell
+
+            If _dataGridViewCellTextProperty Is Nothing Then
+                Return ""
+            End If
+
+            ' Cells whose formatted type is not String always read as an empty string.
+            If _dataGridViewCellTextProperty.FormattedValueType Is System.Type.GetType("System.String") Then
+                If Me.IsCurrentCellDirty Then
+                    Return _dataGridViewCellTextProperty.EditedFormattedValue.ToString()
+                Else
+                    Return _dataGridViewCellTextProperty.FormattedValue.ToString()
+                End If
+            Else
+                Return ""
+            End If
+        End Get
+        Set(ByVal Value As String)
+            If Me.CurrentCell Is Nothing Then Exit Property
+
+            If Me.CurrentCell Is _dataGridViewCellTextProperty Then
+                If Me.IsCurrentCellDirty Then
+                    ' A pending edit is committed first so that it does not overwrite the value
+                    ' assigned next.
+                    Me.EndEdit()
+                End If
+                Me.CurrentCell.Value = Value
+                Me.NotifyCurrentCellDirty(True)
+                ' Edit mode reopens with the whole text selected, and the cell stays marked dirty.
+                Me.BeginEdit(True)
+            Else
+                Beep()
+                MsgBox("Impossibile riportare il 'codice' sulla griglia perchè è stata modificata la cella corrente.", MsgBoxStyle.Information, Me.FindForm().Text)
+            End If
+        End Set
+    End Property
+
+#End Region
+
+#Region "Overload Methods"
+
+    Protected Overloads Overrides Sub OnCellEnter(ByVal e As DataGridViewCellEventArgs)
+        ' This is stored before the base raises CellEnter, so CellEnter handlers already see the
+        ' committed value of the new cell.
+        _cellValueOnEnter = Me.Item(e.ColumnIndex, e.RowIndex).Value
+        MyBase.OnCellEnter(e)
+    End Sub
+
+    Protected Overloads Overrides Sub OnCellMouseDown(ByVal e As DataGridViewCellMouseEventArgs)
+        Try
+            MyBase.OnCellMouseDown(e)
+        Catch excaor As ArgumentOutOfRangeException
+
+            ' Un errore che credo si verifica in accoppiata con un'eccezzione non emersa in visualbasic
+            ' è dovuto al fatto che la rowIndex passate rimangono associate all'indice della tabella così come si trovava quando
+            ' sono state aggiunte, quando si elimina una datarow viene poi ricostruita la grid giustamente, ma l'indice della rowCorrente
+            ' rimane obsoleto. 
+            ' Quando succede evento.
+
+            Me.EndEdit()
+            Me.NotifyCurrentCellDirty(False)
+            ' This is raised only after the edit has ended and the dirty flag is cleared. Handlers
+            ' are expected to rebind or resynchronise the grid.
+            RaiseEvent DataTableDisaligned(Me)
+        Catch exc As Exception
+            MsgBox(exc.Message, MsgBoxStyle.Information, "OnCellMouseDown")
+        End Try
+    End Sub
+
+    Protected Overloads Overrides Sub OnCancelRowEdit(ByVal e As System.Windows.Forms.QuestionEventArgs)
+        Try
+            MyBase.OnCancelRowEdit(e)
+        Catch exc As Exception
+            MsgBox(exc.Message, MsgBoxStyle.Information, "OnCancelRowEdit")
+        End Try
+    End Sub
+
+    Protected Overloads Overrides Sub OnCurrentCellChanged(ByVal e As System.EventArgs)
+        Try
+            MyBase.OnCurrentCellChanged(e)
+        Catch exc As Exception
+            MsgBox(exc.Message, MsgBoxStyle.Information, "OnCurrentCellChanged")
+        End Try
+    End Sub
+
+    Protected Overloads Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
+        ' The default False means a key whose handling threw is reported as not processed.
+        ProcessCmdKey = False
+        Try
+            ProcessCmdKey = MyBase.ProcessCmdKey(msg, keyData)
+        Catch exc As Exception
+            MsgBox(exc.Message, MsgBoxStyle.Information, "ProcessCmdKey")
+        End Try
+    End Function
+
+    Protected Overloads Overrides Sub OnCellEndEdit(ByVal e As DataGridViewCellEventArgs)
+        Try
+            MyBase.OnCellEndEdit(e)
+        Catch exc As Exception
+            MsgBox(exc.Message, MsgBoxStyle.Information, "OnCellEndEdit")
+        End Try
+    End Sub
+
+    Protected Overloads Overrides Function ProcessDataGridViewKey(ByVal e As System.Windows.Forms.KeyEventArgs) As Boolean
+        ProcessDataGridViewKey = False
+        Try
+            If e.KeyCode = Keys.Enter Then
+                ProcessDataGridViewKey = ProcessRightKey(e.KeyData)
+            Else
+                ProcessDataGridViewKey = MyBase.ProcessDataGridViewKey(e)
+            End If
+        Catch excaor As ArgumentOutOfRangeException
+            ' ArgumentOutOfRangeException during key handling is treated like the mouse-down case:
+            ' the edit ends, then DataTableDisaligned is raised.
+            If Me.IsCurrentCellInEditMode Then
+                Me.EndEdit()
+            End If
+            RaiseEvent DataTableDisaligned(Me)
+        Catch exc As Exception
+            MsgBox(exc.Message, MsgBoxStyle.Information, "ProcessDataGridViewKey")
+        End Try
+    End Function
+
+#End Region
+
+#Region "Method Declarations"
+
+    ''' <summary>
+    ''' filterExpression uses DataTable.Select syntax.
+    ''' </summary>
+    Public Shared Function GetRowIndexFromDataRow(ByVal filterExpression As String, ByRef dt As DataTable, ByRef dgv As DataGridView) As Integer
+        Dim rowIndex As Integer = -1
+        Dim dr() As DataRow = dt.Select(filterExpression)
+
+        For Each r As DataGridViewRow In dgv.Rows
+            Dim drv As DataRowView = TryCast(r.DataBoundItem, DataRowView)
+            ' Grid rows are scanned in display order and the last match wins. For example, filter
+            ' matches shown at indices 2 and 5 return 5. The result is -1 when nothing matches or
+            ' the rows are not bound to DataRowViews.
+            If drv IsNot Nothing AndAlso Array.IndexOf(dr, drv.Row) <> -1 Then
+                rowIndex = r.Index
+            End If
+        Next
+        Return rowIndex
+
+    End Function
+
+    Public Shared Function GetRowIndexFromDataRow(ByRef dr() As DataRow, ByRef dgv As DataGridView) As Integer
+        Dim rowIndex As Integer = -1
+
+        For Each r As DataGridViewRow In dgv.Rows
+            Dim drv As DataRowView = TryCast(r.DataBoundItem, DataRowView)
+            If drv IsNot Nothing AndAlso Array.IndexOf(dr, drv.Row) <> -1 Then
+                rowIndex = r.Index
+            End If
+        Next
+        Return rowIndex
+    End Function
+
+    Public Sub ExportDataGridViewToExcel()
+        Dim SFD As New SaveFileDialog
+        SFD.Filter = "XLS files (*.xls)|*.xls"
+        SFD.FilterIndex = 2
+        SFD.RestoreDirectory = True
+        If SFD.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            Dim NomeFile As String = SFD.FileName
+            If Me.DataSource Is Nothing Then
+                Beep()
+                MsgBox("Impossibile eseguire l'export DataGrid vuota.", MsgBoxStyle.Information, "Metodo ExportDataGridViewToExcel")
+            Else
+                Try
+                    Dim ds As New System.Data.DataSet
+                    ' DataSource must be a DataTable itself. A BindingSource or DataView fails the
+                    ' cast, and the error is shown by the catch below. The copy exports a snapshot
+                    ' of the table, not the bound table.
+                    ds.Tables.Add(CType(Me.DataSource, DataTable).Copy)
+                    ExportDatasetToExcel(ds, NomeFile)
+                    MsgBox("Export del file '" & NomeFile & "' eseguito correttamente.", MsgBoxStyle.Information, "Metodo ExportDataGridViewToExcel")
+                    ' This opens the file with the application associated with its extension.
+                    System.Diagnostics.Process.Start(NomeFile)
+                Catch exc As Exception
+                    MsgBox(exc.Message, MsgBoxStyle.Information, "Metodo ExportDataGridViewToExcel")
+                End Try
+            End If
+        End If
+    End Sub
+
+    Public Sub ExportDatasetToExcel(ByVal ds As DataSet, ByVal xlsFilePath As String)
+
+        If xlsFilePath = "" Then Exit Sub
+        Cursor.Current = Cursors.WaitCursor
+
+        ' The old file is deleted first so Jet builds a new workbook instead of adding sheets to
+        ' an existing one.
+        If File.Exists(xlsFilePath) Then Kill(xlsFilePath)
+        ' HDR=YES makes the first sheet row hold the column names. The Jet 4.0 provider is
+        ' available only to 32-bit processes.
+        Using conn As New _
+         System.Data.OleDb.OleDbConnection(String.Format("provider=Microsoft.Jet.OLEDB.4.0; Data Source='{0}';Extended Properties='Excel 8.0;HDR=YES;'", xlsFilePath))
+
+            conn.Open()
+            Dim i As Integer = 0
+            Dim Creates(ds.Tables.Count) As String
+
+            'Eseguo delle create per creare le tabelle 
+            For i = 0 To ds.Tables.Count - 1
+                ' Doubling ']' escapes it inside the bracketed identifier. Every column is created
+                ' as text, which matches the ToString values inserted later.
+                Creates(i) = "CREATE TABLE [" & ds.Tables(i).TableName.Replace("]", "]]") & "]("
+                Dim j As Integer = 0
+                For j = 0 To ds.Tables(i).Columns.Count - 1
+                    Dim dc As Data.DataColumn = ds.Tables(i).Columns(j)
+                    Creates(i) &= " [" & dc.ColumnName.Replace("]", "]]") & "] varchar(255), "
+                Next
+                ' This removes the trailing ", ". For example, "[A] varchar(255), [B]
+                ' varchar(255), " becomes "[A] varchar(255), [B] varchar(255)".
+                Creates(i) = Creates(i).Substring(0, Creates(i).Length - 2)
+                Creates(i) &= ")"
+                Dim cmdCreate As New Data.OleDb.OleDbCommand(Creates(i), conn)
+                Try
+                    cmdCreate.ExecuteNonQuery()
+                Finally
+                    If cmdCreate IsNot Nothing Then DirectCast(cmdCreate, IDisposable).Dispose()
+                End Try
+
+            Next
+
+            Dim cmds(ds.Tables.Count - 1) As String
+            For i = 0 To ds.Tables.Count - 1
+                cmds(i) = "Insert Into [" & ds.Tables(i).TableName.Replace("]", "]]") & "] Values ("
+
+                For j As Integer = 0 To ds.Tables(i).Columns.Count - 1
+                    ' OleDb binds "?" placeholders by position and ignores parameter names, so
+                    ' parameters must be added in column order.
+                    cmds(i) &= "? , "
+                Next
+                cmds(i) = cmds(i).Substring(0, cmds(i).Length - 2)
+                cmds(i) &= ")"
+
+            Next
+
+            For i = 0 To ds.Tables.Count - 1
+                For j As Integer = 0 To ds.Tables(i).Rows.Count - 1
+                    Dim cmdData As New OleDbCommand(cmds(i), conn)
+                    Try
+                        Dim k As Integer = 0
+                        For k = 0 To ds.Tables(i).Columns.Count - 1
+                            ' DBNull.ToString yields an empty string, so null fields become empty
+                            ' cells.
+                            cmdData.Parameters.AddWithValue("@" & ds.Tables(i).Columns(k).ColumnName.ToString, ds.Tables(i).Rows(j).Item(k).ToString)
+                        Next
+                        cmdData.ExecuteNonQuery()
+                        cmdData.Parameters.Clear()
+                    Finally
+                        If cmdData IsNot Nothing Then DirectCast(cmdData, IDisposable).Dispose()
+                    End Try
+                Next
+            Next
+            conn.Close()
+
+            Cursor.Current = Cursors.Default
+        End Using
+    End Sub
+
+    Public Sub ExportDataGridViewToCSV()
+
+        Dim ExportColumnHeader As Boolean = True
+        Dim FieldSeparator As String = ";"
+
+        Dim SFD As New SaveFileDialog
+
+        SFD.Filter = "CSV files (*.csv)|*.csv"
+        SFD.FilterIndex = 2
+        SFD.RestoreDirectory = True
+
+        If SFD.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            Dim NomeFile As String = SFD.FileName
+
+            If Me.DataSource Is Nothing Then
+                Beep()
+                MsgBox("Impossibile eseguire l'export DataGrid vuota.", MsgBoxStyle.Information, "Metodo ExportDataGridViewToCSV")
+            Else
+                Try
+
+                    ' Scorrere colonne e popolare row 1 di intestazione se export header true
+                    ' popolare row2...n con valori delle colonne e delle row
+                    Dim dt As DataTable = CType(Me.DataSource, System.Data.DataTable)
+
+
+                    ' Write the data to the .CSV file
+                    Dim objWriter As StreamWriter = File.CreateText(NomeFile)
+                    Dim FieldSeparatorAsString As String = FieldSeparator
+
+                    ' Define the number of columns
+                    Dim numCols As Integer = dt.Columns.Count - 1
+                    Dim RighaIntestazione As String = ""
+
+
+                    If ExportColumnHeader Then
+
+                        For i As Integer = 0 To numCols
+                            ' The separator is stripped from captions so the header keeps one
+                            ' field per column. Caption defaults to ColumnName.
+                            RighaIntestazione = CStr(RighaIntestazione + (Replace(dt.Columns(i).Caption, FieldSeparatorAsString, "") & IIf(i < numCols, FieldSeparatorAsString, "")))
+                        Next i
+                        objWriter.WriteLine(RighaIntestazione)
+
+                    End If
+
+
+                    ' Reset the Line to Nothing
+                    Dim Riga As String, valore As String
+                    For r As Integer = 0 To dt.Rows.Count - 1
+
+                        Riga = ""
+                        For ColIndex As Integer = 0 To numCols
+
+                            valore = ""
+                            ' Null fields are written as empty fields.
+                            If dt.Rows(r)(ColIndex) Is DBNull.Value Or dt.Rows(r)(ColIndex) Is Nothing Then
+                                valore = ""
+                            Else
+                                valore = dt.Rows(r)(ColIndex).ToString
+                            End If
+
+                            ' Every data field, including the last, is followed by the separator,
+                            ' while the header has none after its last caption. For columns A and
+                            ' B, the header is "A;B" and a row is "1;x;".
+                            Riga = Riga + valore + FieldSeparatorAsString
+
+                        Next
+
+                        ' Write the output line
+                        objWriter.WriteLine(Riga)
+                    Next
+
+                    objWriter.Close()
+                    MsgBox("Export del file '" & NomeFile & "' eseguito correttamente.", MsgBoxStyle.Information, "Metodo ExportDataGridViewToCSV")
+                    System.Diagnostics.Process.Start(NomeFile)
+                Catch exc As Exception
+                    MsgBox(exc.Message, MsgBoxStyle.Information, "Metodo ExportDataGridViewToCSV")
+                End Try
+            End If
+        End If
+    End Sub
+
+    Public Sub EnableCell(ByVal dc As DataGridViewCell, ByVal enabled As Boolean)
+        ' The disabled colours are set on the cell's own style. Re-enabling copies the column's
+        ' default colours back onto it.
+        dc.ReadOnly = Not enabled
+        If enabled Then
+            dc.Style.BackColor = dc.OwningColumn.DefaultCellStyle.BackColor
+            dc.Style.ForeColor = dc.OwningColumn.DefaultCellStyle.ForeColor
+        Else
+            dc.Style.BackColor = Color.Azure
+            dc.Style.ForeColor = Color.DarkGray
+        End If
+    End Sub
+
+#End Region
+
+
+#End Region
+
+End Class

@@ -1,0 +1,12 @@
+Public Class DataGridViewImageButtonOptionsColumn
+    Inherits DataGridViewButtonColumn
+
+    Public Sub New()
+        MyBase.new()
+        CellTemplate = New DataGridViewImageButtonOptionsCell()
+        Width = 22S
+        ' Locked so users cannot widen the 22-pixel image button column.
+        Resizable = DataGridViewTriState.[False]
+    End Sub
+
+End Class
