@@ -49,6 +49,51 @@ Public Class CalendarColumn
     End Function
 End Class
 
+''' <summary>
+''' Date cell of CalendarColumn, edited with CalendarEditingControl; an empty value shows as an
+''' unchecked picker when the column has ShowCheckBox.
+''' </summary>
+Public Class CalendarCell
+    Inherits DataGridViewTextBoxCell
+
+    Public Sub New()
+        ' Short date format.
+        Me.Style.Format = "d"
+    End Sub
+
+    Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
+        MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+        KeepEditType(Me)
+        Dim ctl As CalendarEditingControl = CType(DataGridView.EditingControl, CalendarEditingControl)
+        ctl.ShowCheckBox = CType(OwningColumn, CalendarColumn).ShowCheckBox
+        If IsNothing(Value) OrElse IsDBNull(Value) Then
+            ctl.Value = CType(DefaultNewRowValue, DateTime)
+            ctl.Checked = Not ctl.ShowCheckBox
+        Else
+            ctl.Value = CType(Value, DateTime)
+            ctl.Checked = True
+        End If
+    End Sub
+
+    Public Overrides ReadOnly Property EditType() As Type
+        Get
+            Return GetType(CalendarEditingControl)
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ValueType() As Type
+        Get
+            Return GetType(DateTime)
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property DefaultNewRowValue() As Object
+        Get
+            Return DateTime.Now.Date
+        End Get
+    End Property
+End Class
+
 #Region "DateControls"
 
 ''' <summary>
@@ -274,6 +319,7 @@ Public Class DataGridViewDateCell
         ' The base call must come first so the grid's EditingControl exists and is sized before it
         ' is cast and filled in.
         MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+        KeepEditType(Me)
         pColumn = CType(MyBase.OwningColumn(), DataGridViewDateColumn)
         ' Holds only while EditType returns DateEditingControl; a different type would make this
         ' cast fail.
@@ -405,6 +451,7 @@ Public Class DataGridViewDateTimeCell
 
     Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
         MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+        KeepEditType(Me)
         pColumn = CType(OwningColumn(), DataGridViewDateTimeColumn)
         Dim ctl As DateTimeEditingControl = CType(DataGridView.EditingControl(), DateTimeEditingControl)
         ctl.KeyPressedToStartEdit = _keyPressedToStartEdit

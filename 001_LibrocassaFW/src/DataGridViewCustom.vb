@@ -88,7 +88,7 @@ Public Class DataGridViewCustom
                 cellValue = Me.CurrentCell.Value
             End If
 
-            RaiseEvent KeyDownF4(Me, cellValue, Me.CurrentCell.ColumnIndex, Me.CurrentCell.RowIndex)
+            RaiseEvent KeyDownF5(Me, cellValue, Me.CurrentCell.ColumnIndex, Me.CurrentCell.RowIndex)
 
             Return MyBase.ProcessDialogKey(keyData)
         Else

@@ -31,6 +31,7 @@ Public Class DataGridViewTextBoxNumericCell
     Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
         ' The base call comes first, so the settings below are the ones left on the editor.
         MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+        KeepEditType(Me)
 
         ' Associa la colonna alla cella
         pColumn = CType(OwningColumn, DataGridViewTextBoxNumericColumn)

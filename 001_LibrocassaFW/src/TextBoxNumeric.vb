@@ -26,6 +26,8 @@ Public Class TextBoxNumeric
     '           
     ' - decimale: Significa che oltre alla parte intera
     '             è ammessa anche la parte decimale
+    ' - Importo: un importo con NumeroDecimali decimali
+    ' - Percentuale: una percentuale, non oltre 100
 
     ' La proprietà NumeroDecimali indica quante cifre decimali
     ' può contenere il numero.
@@ -53,6 +55,8 @@ Public Class TextBoxNumeric
     Public Enum tipiNumero As Int32
         intero = 0
         decimale = 1
+        Importo = 2
+        Percentuale = 3
     End Enum
     Private _tipoNumero As tipiNumero = tipiNumero.decimale
 
@@ -435,11 +439,18 @@ Public Class TextBoxNumeric
                             Text = old_text
                             Me.SelectionStart = old_pos
                         End If
-                    Case tipiNumero.decimale
-                        ' The same limit check for decimal values, using a fixed bound of about
-                        ' one thousand billion.
+                    Case tipiNumero.decimale, tipiNumero.Importo
+                        ' The same limit check for decimal values and amounts, using a fixed bound
+                        ' of about one thousand billion.
                         If NumericValue <= -999999999999.99988D Or
                             NumericValue >= 999999999999.99988D Then
+                            Beep()
+                            Text = old_text
+                            Me.SelectionStart = old_pos
+                        End If
+                    Case tipiNumero.Percentuale
+                        ' A percentage cannot go past 100 either way.
+                        If NumericValue < -100D Or NumericValue > 100D Then
                             Beep()
                             Text = old_text
                             Me.SelectionStart = old_pos
