@@ -214,4 +214,26 @@ Public Class LibrocassaFWTests
         Assert.Equal({"Codice;Importo", "A;1;12,5;", "B;;"}, File.ReadAllLines(path))
     End Sub
 
+    <Fact>
+    Public Sub ExportToExcel_WritesTheTableThroughJet()
+        _table.TableName = "Movimenti"
+        _table.Columns.Add("Codice")
+        _table.Columns.Add("Importo", GetType(Decimal))
+        _table.Rows.Add("A", 12.5D)
+        _table.Rows.Add("B", DBNull.Value)
+        _grid.DataSource = _table
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xls")
+        Using driver As New DialogDriver
+            driver.FileNames.Enqueue(path)
+            _grid.ExportDataGridViewToExcel()
+            Assert.Contains(driver.Messages, Function(m) m.Contains("eseguito correttamente"))
+        End Using
+        Dim foglio As New DataTable
+        Using conn As New OleDb.OleDbConnection(String.Format("provider=Microsoft.Jet.OLEDB.4.0; Data Source='{0}';Extended Properties='Excel 8.0;HDR=YES;'", path))
+            Dim adapter As New OleDb.OleDbDataAdapter With {.SelectCommand = New OleDb.OleDbCommand("SELECT Codice, Importo FROM [Movimenti]", conn)}
+            adapter.Fill(foglio)
+        End Using
+        Assert.Equal({"A|12,5", "B|"}, From r As DataRow In foglio.Rows Select r(0) & "|" & r(1))
+    End Sub
+
 End Class

@@ -220,7 +220,7 @@ Public Module Utilities
         ElseIf ObjectType = enumObjectType.DateTimeType And IsDBNull(obj) Then
             CheckDBNull = Nothing
         ElseIf ObjectType = enumObjectType.BytesType And IsDBNull(obj) Then
-            CheckDBNull = LibrocassaNET.Convert.ByteArray.HexStringToByte("0")
+            CheckDBNull = HexStringToByte("0")
         End If
 
         Exit Function

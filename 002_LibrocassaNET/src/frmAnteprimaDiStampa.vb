@@ -1,3 +1,4 @@
+Imports System.Collections
 Public Class frmAnteprimaDiStampa
 
     ''' <summary>

@@ -859,7 +859,7 @@ Public Class frmMainForm
         Dim frmOpz As frmOpzioni
 
         ' Verifica se l'utente è di tipo amministrativo oppure è l'utente generale.
-        If (Not Me._utenti.GetTipologiaUtente(_parametriUtente.nomeUtente) = TipologiaUtente.generale) And _
+        If (Not Me._utenti.GetTipologiaUtente(_parametriUtente.nomeUtente) = Utenti.TipologieUtenti.amministratori) And _
            (Not _parametriUtente.nomeUtente = "admin") Then
 
             Beep()
@@ -1028,7 +1028,7 @@ Public Class frmMainForm
         ' **************************
 
         DtaDaAnnoPrecedente = New Date(CInt(Me.tscAnno.Text), (Me.tscMese.SelectedIndex + 1), 1)
-        DtaDaAnnoPrecedente = DateAdd(DateInterval.Day, -1, DtaDaAnnoPrecedente)
+        DtaDaAnnoPrecedente = DateAdd(DateInterval.Day, -1, DtaDaAnnoPrecedente.Value)
 
         DtaDaMeseCorrente = New Date(CInt(Me.tscAnno.Text), (Me.tscMese.SelectedIndex + 1), 1)
 

@@ -49,9 +49,9 @@ Public Class DBNullChecker
             ' accept that CType to DateTime turns it into DateTime.MinValue.
             CheckDBNull = Nothing
         ElseIf ObjectType = enumObjectType.BytesType And IsDBNull(obj) Then
-            ' The byte default is whatever ByteArray.HexStringToByte("0") yields, so every byte
+            ' The byte default is whatever Utilities.HexStringToByte("0") yields, so every byte
             ' branch in these helpers returns the same value.
-            CheckDBNull = ByteArray.HexStringToByte("0")
+            CheckDBNull = Utilities.HexStringToByte("0")
         End If
 
     End Function
@@ -78,7 +78,7 @@ Public Class DBNullChecker
         ElseIf ObjectType = enumObjectType.DateTimeType And IsDBNull(obj) Then
             obj = Nothing
         ElseIf ObjectType = enumObjectType.BytesType And IsDBNull(obj) Then
-            obj = ByteArray.HexStringToByte("0")
+            obj = Utilities.HexStringToByte("0")
         End If
     End Sub
 
@@ -199,7 +199,7 @@ Public Class DBNullChecker
         ElseIf cell.ValueType Is Type.GetType("System.Byte[]") Then
             If cell.Value Is Nothing Or cell.Value Is DBNull.Value Then
                 If defaultValue Is Nothing Then
-                    Return ByteArray.HexStringToByte("0")
+                    Return Utilities.HexStringToByte("0")
                 Else
                     Return CType(defaultValue, Byte())
                 End If
@@ -239,7 +239,7 @@ Public Class DBNullChecker
         ElseIf ObjectType = enumObjectType.DateTimeType And (IsDBNull(v) Or v Is Nothing) Then
             CheckDBNullCellValidating = Nothing
         ElseIf ObjectType = enumObjectType.BytesType And (IsDBNull(v) Or v Is Nothing) Then
-            CheckDBNullCellValidating = ByteArray.HexStringToByte("0")
+            CheckDBNullCellValidating = Utilities.HexStringToByte("0")
         End If
 
     End Function

@@ -67,7 +67,7 @@ Public Class DataGridViewValue
             Return CType(cell.Value, Decimal)
         ElseIf cell.ValueType Is Type.GetType("System.Byte[]") Then
             If IsDBNull(cell.Value) Then
-                cell.Value = ByteArray.HexStringToByte("0")
+                cell.Value = Utilities.HexStringToByte("0")
             End If
             ' Returned as stored, without a cast to Byte().
             Return cell.Value

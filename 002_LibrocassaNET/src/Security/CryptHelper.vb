@@ -50,7 +50,7 @@ Public Class CryptHelper
         Dim Value As String = ""
         Try
 
-            buffer = Convert.FromBase64String(sQueryString)
+            buffer = System.Convert.FromBase64String(sQueryString)
 
             ' Create MD5 Hash
             des.Key = MD5.ComputeHash(System.Text.Encoding.ASCII.GetBytes(lscryptoKey))
@@ -94,7 +94,7 @@ Public Class CryptHelper
             des.Key = MD5.ComputeHash(System.Text.Encoding.ASCII.GetBytes(lscryptoKey))
             des.IV = lbtVector
 
-            sInputVal = Convert.ToBase64String(des.CreateEncryptor().TransformFinalBlock(buffer, 0, buffer.Length))
+            sInputVal = System.Convert.ToBase64String(des.CreateEncryptor().TransformFinalBlock(buffer, 0, buffer.Length))
 
             Value = sInputVal
 

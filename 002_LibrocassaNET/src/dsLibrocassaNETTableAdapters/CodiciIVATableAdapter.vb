@@ -1,3 +1,4 @@
+Imports LibrocassaNET.dsLibrocassaNET
 Imports System.Data.OleDb
 Imports System.Reflection
 
