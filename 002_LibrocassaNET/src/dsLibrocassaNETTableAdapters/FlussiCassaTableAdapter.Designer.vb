@@ -313,6 +313,8 @@ Namespace dsLibrocassaNETTableAdapters
             Me.Adapter.SelectCommand = cmd
             Dim returnValue As Global.System.Data.DataTable = New Global.System.Data.DataTable()
             Me.Adapter.Fill(returnValue)
+            ' The key lets Merge put the saved rows back onto the rows of the grid instead of adding them again.
+            returnValue.PrimaryKey = New Global.System.Data.DataColumn() {returnValue.Columns("ID")}
             Return returnValue
         End Function
         

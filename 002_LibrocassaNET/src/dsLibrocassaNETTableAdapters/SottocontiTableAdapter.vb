@@ -39,12 +39,16 @@ Namespace dsLibrocassaNETTableAdapters
         End Function
 
         ''' <summary>
-        ''' The list with a first row of empty code and emptyText as description, as
-        ''' CodiciIVATableAdapter.GetElencoCodiciIVAAllowEmpty builds it.
+        ''' The list with a first row of empty code and emptyText as description, there even when
+        ''' there are no accounts: the main window's "Tutti" always needs it.
         ''' </summary>
         Public Function GetElencoSottocontiAllowEmpty(ByVal emptyText As String) As DataTable
-            Return FillTable(New DataTable, "SELECT '' AS Sottoconto, ? AS Descrizione FROM Sottoconti " &
-                                            "UNION SELECT Sottoconto, Descrizione FROM Sottoconti ORDER BY Sottoconto", emptyText)
+            Dim elenco As DataTable = GetElencoSottoconti()
+            Dim vuota As DataRow = elenco.NewRow()
+            vuota("Sottoconto") = ""
+            vuota("Descrizione") = emptyText
+            elenco.Rows.InsertAt(vuota, 0)
+            Return elenco
         End Function
 
         Public Function InsertCustom(ByVal Sottoconto As String, ByVal Descrizione As String, ByVal TS As Date?) As Integer

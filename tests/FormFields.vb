@@ -1,0 +1,16 @@
+Imports System.Reflection
+
+''' <summary>
+''' The controls and fields of the program's forms, which are Friend or Private.
+''' </summary>
+Public Module FormFields
+
+    Private Const Membri As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+
+    Public Function Campo(Of T)(ByVal form As Object, ByVal name As String) As T
+        Dim proprieta As PropertyInfo = form.GetType().GetProperty(name, Membri)
+        If proprieta IsNot Nothing Then Return CType(proprieta.GetValue(form, Nothing), T)
+        Return CType(form.GetType().GetField(name, Membri).GetValue(form), T)
+    End Function
+
+End Module
