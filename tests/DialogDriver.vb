@@ -3,7 +3,7 @@ Imports System.Reflection
 ''' <summary>
 ''' Answers the modal windows that a job opens while a test drives it, from a WinForms timer that
 ''' ticks inside their modal loop: message boxes (their texts are kept in Messages), file dialogs
-''' (given the next name in FileNames) and the program's own forms (handed to OnForm).
+''' (given the next name in FileNames) and the program's own forms (each handed once to OnForm).
 ''' </summary>
 Public Class DialogDriver
     Implements IDisposable
@@ -13,6 +13,7 @@ Public Class DialogDriver
     Public ReadOnly MessageAnswers As New Queue(Of DialogResult)
     Public ReadOnly FileNames As New Queue(Of String)
     Public OnForm As Action(Of Form)
+    Private ReadOnly _handed As New HashSet(Of Form)
 
     Public Sub New()
         _timer.Start()
@@ -43,8 +44,10 @@ Public Class DialogDriver
                     CType(Field(dialog, "fileNameComboBox"), ComboBox).Text = FileNames.Dequeue()
                     GetType(FileDialog).GetMethod("OnClickOpenSaveButton", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dialog, New Object() {Nothing, EventArgs.Empty})
                 End If
-            ElseIf OnForm IsNot Nothing Then
-                OnForm(f)
+            ElseIf OnForm IsNot Nothing AndAlso _handed.Add(f) Then
+                ' Run after the tick, so that the timer ticks again inside the dialogs it opens.
+                Dim form As Form = f
+                f.BeginInvoke(New MethodInvoker(Sub() OnForm(form)))
             End If
         Next
     End Sub
