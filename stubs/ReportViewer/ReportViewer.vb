@@ -81,9 +81,10 @@ Public Class LocalReport
 
     ''' <summary>
     ''' The report as lines of text: title, parameters, then for each data set the report names the
-    ''' rows of the data source of that name, one line each with the columns separated by tabs.
+    ''' rows of the data source of that name, one line each, the columns aligned in width, or
+    ''' separated by tabs.
     ''' </summary>
-    Friend Function Lines() As List(Of String)
+    Friend Function Lines(Optional ByVal tabs As Boolean = False) As List(Of String)
         Dim result As New List(Of String) From {DisplayName, ""}
         For Each p As KeyValuePair(Of String, String) In _parameters
             result.Add(p.Key & ": " & p.Value)
@@ -92,10 +93,12 @@ Public Class LocalReport
             Dim source As ReportDataSource = _dataSources.LastOrDefault(Function(s) s.Name = dataSetName)
             Dim table As DataTable = If(source Is Nothing, Nothing, TryCast(source.Value, DataTable))
             If table Is Nothing Then Continue For
+            Dim rows As New List(Of String()) From {(From c As DataColumn In table.Columns Select c.ColumnName).ToArray()}
+            rows.AddRange(From row As DataRow In table.Rows Select (From v In row.ItemArray Select Testo(v)).ToArray())
+            Dim widths() As Integer = (From i In Enumerable.Range(0, table.Columns.Count) Select rows.Max(Function(r) r(i).Length)).ToArray()
             result.Add("")
-            result.Add(String.Join(vbTab, From c As DataColumn In table.Columns Select c.ColumnName))
-            For Each row As DataRow In table.Rows
-                result.Add(String.Join(vbTab, From v In row.ItemArray Select Testo(v)))
+            For Each cells As String() In rows
+                result.Add(If(tabs, String.Join(vbTab, cells), String.Join("  ", cells.Select(Function(c, i) c.PadRight(widths(i)))).TrimEnd()))
             Next
         Next
         Return result
@@ -122,7 +125,7 @@ Public Class LocalReport
             Case "EXCEL"
                 mimeType = "application/vnd.ms-excel"
                 fileNameExtension = "xls"
-                Return New UTF8Encoding(True).GetBytes(String.Join(vbCrLf, Lines()) & vbCrLf)
+                Return New UTF8Encoding(True).GetBytes(String.Join(vbCrLf, Lines(True)) & vbCrLf)
             Case "WORD"
                 mimeType = "application/msword"
                 fileNameExtension = "doc"
@@ -159,7 +162,7 @@ Public Class LocalReport
     Private Function Pdf() As Byte()
         Dim text As New StringBuilder("BT /F1 9 Tf 11 TL 30 810 Td ")
         For Each line As String In Lines()
-            text.Append("(" & line.Replace("\", "\\").Replace("(", "\(").Replace(")", "\)").Replace(vbTab, "   ") & ") Tj T* ")
+            text.Append("(" & line.Replace("\", "\\").Replace("(", "\(").Replace(")", "\)") & ") Tj T* ")
         Next
         text.Append("ET")
         Dim objects As String() = {
@@ -192,7 +195,7 @@ Public Class LocalReport
             g.Clear(Color.White)
             Dim y As Single = 30
             For Each line As String In Lines()
-                g.DrawString(line.Replace(vbTab, "   "), font, Brushes.Black, 30, y)
+                g.DrawString(line, font, Brushes.Black, 30, y)
                 y += font.GetHeight(g) + 2
             Next
         End Using
@@ -231,7 +234,7 @@ Public Class ReportViewer
     Inherits UserControl
 
     Private ReadOnly _localReport As New LocalReport
-    Private ReadOnly _testo As New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both, .WordWrap = False, .Dock = DockStyle.Fill,
+    Private ReadOnly _testo As New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both, .WordWrap = False, .Dock = DockStyle.Fill, .TabStop = False,
                                                  .Font = New Font(FontFamily.GenericMonospace, 9), .BackColor = Color.White}
 
     Public Event RenderingComplete(ByVal sender As Object, ByVal e As RenderingCompleteEventArgs)
