@@ -14,6 +14,7 @@ Public Class DialogDriver
     Public ReadOnly FileNames As New Queue(Of String)
     Public OnForm As Action(Of Form)
     Private ReadOnly _handed As New HashSet(Of Form)
+    Private ReadOnly _answered As New List(Of Form)
 
     Public Sub New()
         _timer.Start()
@@ -33,6 +34,7 @@ Public Class DialogDriver
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If Not f.Visible OrElse Not f.Modal Then Continue For
             Dim typeName As String = f.GetType().FullName
+            If Not _answered.Contains(f) Then _answered.Add(f)
             If typeName.EndsWith("MessageBoxForm") Then
                 Messages.Add(CStr(Field(f, "msgbox_text")))
                 f.DialogResult = If(MessageAnswers.Count > 0, MessageAnswers.Dequeue(), DialogResult.OK)
@@ -52,7 +54,14 @@ Public Class DialogDriver
         Next
     End Sub
 
+    ''' <summary>
+    ''' Disposes the dialogs it answered too, while their owners are still there: left to the
+    ''' finalizer, they make Mono's GDI+ fail.
+    ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         _timer.Dispose()
+        For Each f As Form In _answered
+            f.Dispose()
+        Next
     End Sub
 End Class

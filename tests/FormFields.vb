@@ -13,4 +13,21 @@ Public Module FormFields
         Return CType(form.GetType().GetField(name, Membri).GetValue(form), T)
     End Function
 
+    ''' <summary>
+    ''' Disposes the form and the dialogs it owns, and runs the finalizers now: a form left to a
+    ''' finalizer when the test domain unloads makes Mono's GDI+ fail.
+    ''' </summary>
+    Public Sub Chiudi(ByVal form As Form)
+        Dispose(form)
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+    End Sub
+
+    Private Sub Dispose(ByVal form As Form)
+        For Each owned As Form In form.OwnedForms
+            Dispose(owned)
+        Next
+        form.Dispose()
+    End Sub
+
 End Module

@@ -20,8 +20,8 @@ Public Class OptionsTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If _form IsNot Nothing Then _form.Dispose()
         _driver.Dispose()
+        If _form IsNot Nothing Then Chiudi(_form)
     End Sub
 
     Private Function Apri(ByVal utente As String, Optional ByVal password As String = "") As frmMainForm
@@ -92,7 +92,7 @@ Public Class OptionsTests
         Apri("rossi").EseguiComando("Opzioni generali ...")
         Assert.Contains(_driver.Messages, Function(m) m.Contains("solo per gli utenti di tipo amministrativo"))
         Assert.Empty(aperte)
-        _form.Dispose()
+        _form.Close()
         Apri("bianchi").EseguiComando("Opzioni generali ...")
         Assert.Equal({"frmOpzioni"}, aperte)
     End Sub
@@ -208,7 +208,7 @@ Public Class OptionsTests
         Dim colonna As DataGridViewColumn = Campo(Of DataGridViewCustom)(_form, "dgDati").Columns("Entrate")
         Assert.Equal({"Descrizione", "333"}, {colonna.HeaderText, CStr(colonna.Width)})
         Assert.False(Campo(Of DataGridViewCustom)(_form, "dgDati").Columns("Imponibile").Visible)
-        _form.Dispose()
+        _form.Close()
 
         Apri("admin")
         Assert.Equal("Descrizione", Campo(Of DataGridViewCustom)(_form, "dgDati").Columns("Entrate").HeaderText)
@@ -219,14 +219,14 @@ Public Class OptionsTests
         Call New Utenti().Insert("rossi", "", "Mario Rossi", 0)
         Apri("admin")
         ImpostaColonna("UtenteGlobale", "Per tutti")
-        _form.Dispose()
+        _form.Close()
         Apri("rossi")
         Assert.Equal("Per tutti", Campo(Of DataGridViewCustom)(_form, "dgDati").Columns("Entrate").HeaderText)
         ImpostaColonna("rossi", "Solo Rossi")
-        _form.Dispose()
+        _form.Close()
         Apri("rossi")
         Assert.Equal("Solo Rossi", Campo(Of DataGridViewCustom)(_form, "dgDati").Columns("Entrate").HeaderText)
-        _form.Dispose()
+        _form.Close()
         Apri("admin")
         Assert.Equal("Per tutti", Campo(Of DataGridViewCustom)(_form, "dgDati").Columns("Entrate").HeaderText)
     End Sub

@@ -31,8 +31,8 @@ Public Class PrintTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        _form.Dispose()
         _driver.Dispose()
+        Chiudi(_form)
         Environment.CurrentDirectory = _cartellaIniziale
     End Sub
 

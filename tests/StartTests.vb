@@ -21,8 +21,8 @@ Public Class StartTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If _form IsNot Nothing Then _form.Dispose()
         _driver.Dispose()
+        If _form IsNot Nothing Then Chiudi(_form)
     End Sub
 
     Private Function Apri() As frmMainForm

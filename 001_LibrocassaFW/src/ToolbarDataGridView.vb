@@ -124,6 +124,12 @@ Public Class ToolbarDataGridView
         tsControlliDatagridview.Items.Item("tsbSepElimina").Visible = _showSeparatorElimina
     End Sub
 
+    Private Sub ToolbarDataGridView_Disposed(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Disposed
+        ' A disposed toolbar stops following its grid, which can still raise row events while the
+        ' form disposes it.
+        DataGridViewCollegata = Nothing
+    End Sub
+
     Private Sub ToolStripClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' If the focused control fails validation, for example a cell holding a rejected value,
         ' the command is not run at all.

@@ -50,7 +50,7 @@ Public Module Utilities
 
     Public Function GetClientName() As String
         Dim osDrive As String
-        osDrive = System.Environment.SystemDirectory.Substring(0, 2)
+        osDrive = Left(System.Environment.SystemDirectory, 2)
         Return GetComputerName() + "_HDS_" + GetDriveSerialNumber(osDrive)
     End Function
 

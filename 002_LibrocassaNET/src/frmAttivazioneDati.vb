@@ -61,7 +61,10 @@ Public Class frmAttivazioneDati
         Else
             Me.txtDataRilascio.DateValue = Nothing
         End If
+        ' Mono's ListBox selects an item when it is bound, which a list without selection refuses.
+        Me.lstModuliAttivi.SelectionMode = SelectionMode.One
         Me.lstModuliAttivi.DataSource = _parametriAttivazione.GetListModuliAttivi()
+        Me.lstModuliAttivi.SelectionMode = SelectionMode.None
 
         If _parametriAttivazione.RagioneSociale = "" Then
             Me.btnNuovaAttivazione.Text = "&Inserisci codice di attivazione ..."

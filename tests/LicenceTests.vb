@@ -1,0 +1,146 @@
+Imports System.Globalization
+Imports System.IO
+Imports System.Net
+Imports System.Threading
+Imports LibrocassaNET
+
+''' <summary>
+''' The licence, update and help commands of the main window, against the refusing licence server
+''' stand-in and a small web server on this machine.
+''' </summary>
+Public Class LicenceTests
+    Implements IDisposable
+
+    Private ReadOnly _server As New LicenceServer.LicenceServer("http://127.0.0.1:8732/LicenceServer/")
+    Private ReadOnly _driver As New DialogDriver
+    Private ReadOnly _attivazione As New ParametriAttivazione With {.IsInDemoMode = True, .ExpirationDateDemo = Today.AddDays(30)}
+    Private ReadOnly _form As frmMainForm
+    ' What the commands write beside the program: under this test host, beside the runner.
+    Private ReadOnly _creati() As String = {"internalreports.ini", "chiave.txt", "Temp"}
+    Private ReadOnly _esistenti As List(Of String)
+
+    Public Sub New()
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("it-IT")
+        TestDatabase.Fresh()
+        _esistenti = _creati.Where(Function(n) File.Exists(Accanto(n)) OrElse Directory.Exists(Accanto(n))).ToList()
+        _form = New frmMainForm(New ParametriUtente With {.nomeUtente = "admin"}, _attivazione)
+        _form.Show()
+    End Sub
+
+    Private Shared Function Accanto(ByVal name As String) As String
+        Return Path.Combine(Application.StartupPath, name)
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _driver.Dispose()
+        Chiudi(_form)
+        _server.Stop()
+        For Each name As String In _creati.Except(_esistenti)
+            If File.Exists(Accanto(name)) Then File.Delete(Accanto(name))
+            If Directory.Exists(Accanto(name)) Then Directory.Delete(Accanto(name), True)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub GestioneDatiLicenza_TheServerRefusesTheCodeAndDemoModeStays()
+        Dim datiMostrati As String = Nothing
+        _driver.MessageAnswers.Enqueue(DialogResult.OK)
+        _driver.OnForm = Sub(f)
+                             Select Case f.GetType().Name
+                                 Case "frmAttivazioneDati"
+                                     datiMostrati = Campo(Of TextBox)(f, "txtRagioneSociale").Text & "|" & Campo(Of TextBox)(f, "txtMatricola").Text
+                                     Campo(Of Button)(f, "btnNuovaAttivazione").PerformClick()
+                                 Case "frmAttivazioneCodici"
+                                     Campo(Of TextBox)(f, "txtCodiceAttivazione").Text = "QUALSIASI-CODICE"
+                                     Campo(Of Button)(f, "btnOk").PerformClick()
+                                     Campo(Of Button)(f, "btnCancel").PerformClick()
+                             End Select
+                         End Sub
+        _form.EseguiComando("Gestione dati licenza")
+        Assert.Equal("|0", datiMostrati)
+        Assert.Contains(_driver.Messages, Function(m) m.StartsWith("Riscontrati i seguenti errori: il codice di attivazione non è riconosciuto"))
+        Assert.True(_attivazione.IsInDemoMode)
+        Assert.False(File.Exists(Accanto("chiave.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub GestioneDatiLicenza_CannotDeregisterWithoutALicence()
+        _driver.OnForm = Sub(f) Campo(Of Button)(f, "btnAnnullaRegistrazione").PerformClick()
+        _form.EseguiComando("Gestione dati licenza")
+        Assert.Equal({"Software non attivato, impossibile proseguire con la deregistrazione."}, _driver.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub AggiornaCodici_TheServerRefusalKeepsDemoMode()
+        Dim licenza As New ParametriAttivazione With {.Matricola = 123, .IsInDemoMode = False}
+        Dim errore As String = ""
+        Assert.False(New RegistrationHelper().AggiornaCodiciAttivazione(licenza, errore))
+        Assert.Equal("Il server delle licenze non riconosce questa installazione.", errore)
+        Assert.True(licenza.IsInDemoMode)
+    End Sub
+
+    <Fact>
+    Public Sub GetClientName_IsTheComputerAndItsVolume()
+        Assert.Matches("^" & Environment.MachineName & "_HDS_[0-9A-F]{8}$", Utilities.GetClientName())
+    End Sub
+
+    <Fact>
+    Public Sub ScaricaAggiornamenti_DownloadsTheParameterIntoTemp()
+        _form.EseguiComando("Scarica aggiornamenti")
+        Assert.Contains(_driver.Messages, Function(m) m.Contains("'Comando download aggiornamenti'"))
+
+        Using web As New HttpListener
+            web.Prefixes.Add("http://127.0.0.1:8733/")
+            web.Start()
+            Dim contenuto As Byte() = Text.Encoding.ASCII.GetBytes("aggiornamento")
+            Dim servi = Sub()
+                            Try
+                                Do
+                                    Dim context As HttpListenerContext = web.GetContext()
+                                    context.Response.ContentLength64 = contenuto.Length
+                                    context.Response.OutputStream.Write(contenuto, 0, contenuto.Length)
+                                    context.Response.Close()
+                                Loop
+                            Catch ex As HttpListenerException
+                                ' The test is over and closed the listener.
+                            End Try
+                        End Sub
+            Dim server As New Thread(servi) With {.IsBackground = True}
+            server.Start()
+            Call New Parametri().Salva("UtenteGlobale", "Comando download aggiornamenti", "http://127.0.0.1:8733/setup.exe")
+            _form.EseguiComando("Scarica aggiornamenti")
+            Dim downloader As AsyncDownloader = Application.OpenForms.OfType(Of AsyncDownloader)().Single()
+            Assert.Equal(Path.Combine(Application.StartupPath, "Temp", "setup.exe"), downloader.NomeFileLocale.Replace("\"c, Path.DirectorySeparatorChar))
+            ' Starting the downloaded setup closes the program first, after a message.
+            Dim errori As New List(Of Exception)
+            Dim registra As ThreadExceptionEventHandler = Sub(sender, e) errori.Add(e.Exception)
+            AddHandler Application.ThreadException, registra
+            Try
+                Campo(Of Button)(downloader, "btnStartDownload").PerformClick()
+                Dim limite As Date = Now.AddSeconds(10)
+                Do While downloader.downloadState <> AsyncDownloader.downloadStates.downloadCompletato AndAlso Now < limite
+                    Application.DoEvents()
+                    Thread.Sleep(20)
+                Loop
+            Finally
+                RemoveHandler Application.ThreadException, registra
+            End Try
+            Assert.Equal("aggiornamento", File.ReadAllText(Accanto("Temp/setup.exe")))
+            Assert.Contains(_driver.Messages, Function(m) m.Contains("sarà chiusa automaticamente"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Manuale_IsLookedUpBesideTheProgram()
+        Dim manuale As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Manuale - LibrocassaNET.doc")
+        Assert.StartsWith("{\rtf1", File.ReadAllText(manuale))
+        File.Move(manuale, manuale & ".nascosto")
+        Try
+            _form.EseguiComando("Manuale LibrocassaNET")
+        Finally
+            File.Move(manuale & ".nascosto", manuale)
+        End Try
+        Assert.Contains(_driver.Messages, Function(m) m.StartsWith("Impossibile trovare il file"))
+    End Sub
+
+End Class
