@@ -150,7 +150,7 @@ Friend Class DateTimeEditingControl
 
     Protected Overrides ReadOnly Property FormatoData() As String
         Get
-            Return "dd/MM/yyyy HH:mm:ss"
+            Return TextboxTS.FORMATO_TS
         End Get
     End Property
 End Class

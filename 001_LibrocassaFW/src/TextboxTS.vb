@@ -4,9 +4,11 @@
 Public Class TextboxTS
     Inherits TextBoxDate
 
+    Friend Const FORMATO_TS As String = "dd/MM/yyyy HH:mm:ss"
+
     Protected Overrides ReadOnly Property FormatoData() As String
         Get
-            Return "dd/MM/yyyy HH:mm:ss"
+            Return FORMATO_TS
         End Get
     End Property
 
