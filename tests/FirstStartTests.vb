@@ -12,6 +12,7 @@ Public Class FirstStartTests
     Private Shared _driver As DialogDriver
     Private Shared WithEvents _mainWatcher As Timer
     Private Shared _esito As String = ""
+    Private Shared _manualeChiesto As Boolean
 
     ''' <summary>
     ''' The program's start, answering the trial prompt with the demo button, logging in as admin,
@@ -33,10 +34,21 @@ Public Class FirstStartTests
 
     Private Shared Sub MainWatcher_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles _mainWatcher.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If TypeOf f Is frmMainForm AndAlso f.Visible Then
+            If TypeOf f Is frmMainForm AndAlso f.Visible AndAlso _driver.Messages.Count = 0 Then
+                ' The manual, a document, is handed to no program under Mono: a command of the
+                ' running program that fails so.
+                If _manualeChiesto Then Continue For
+                _manualeChiesto = True
+                Try
+                    CType(f, frmMainForm).EseguiComando("Manuale LibrocassaNET")
+                Catch ex As Exception
+                    ' What Windows Forms does with an exception that a command leaves unhandled.
+                    Application.OnThreadException(ex)
+                End Try
+            ElseIf TypeOf f Is frmMainForm AndAlso f.Visible Then
                 Dim attivazione As ParametriAttivazione = Campo(Of ParametriAttivazione)(f, "_parametriAttivazione")
                 Dim righe As DataTable = CType(Campo(Of DataGridView)(f, "dgDati").DataSource, DataTable)
-                _esito = String.Format("{0};{1:yyyy-MM-dd};{2}", attivazione.IsInDemoMode, attivazione.ExpirationDateDemo, righe.Rows.Count)
+                _esito = String.Format("{0};{1:yyyy-MM-dd};{2};{3}", attivazione.IsInDemoMode, attivazione.ExpirationDateDemo, righe.Rows.Count, _driver.Messages(0))
                 f.Close()
             End If
         Next
@@ -63,6 +75,8 @@ Public Class FirstStartTests
 
         Dim esito() As String = Avvia(cartella)
         Assert.Equal("True", esito(0))
+        ' The failure is told, and the program goes on.
+        Assert.Equal("Access denied", esito(3))
         Assert.InRange(Date.ParseExact(esito(1), "yyyy-MM-dd", CultureInfo.InvariantCulture), Today, Today.AddDays(30))
         Assert.True(File.Exists(Path.Combine(cartella, "internalreports.ini")))
         Assert.True(File.Exists(Path.Combine(cartella, "DB", "LibrocassaNET.mdb")))

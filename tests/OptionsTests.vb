@@ -142,6 +142,29 @@ Public Class OptionsTests
     End Sub
 
     <Fact>
+    Public Sub OpzioniGenerali_DisposeTheUserEditorSoThatTheCollectorSparesTheProgram()
+        Dim aperte As New List(Of Form)
+        _driver.OnForm = Sub(f)
+                             aperte.Add(f)
+                             If TypeOf f Is frmOpzioni Then
+                                 Clic(f, "btnAddSoggetto")
+                                 Clic(f, "btnCancel")
+                             Else
+                                 Scrivi(f, "txtUtente", "admin")
+                                 Scrivi(f, "txtDescrizioneUtente", "Doppione")
+                                 Clic(f, "bntConferma")
+                                 Clic(f, "btnAnnulla")
+                             End If
+                         End Sub
+        Apri("admin").EseguiComando("Opzioni generali ...")
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+        Assert.Contains("Codice utente già utilizzato", _driver.Messages.Single())
+        Assert.Equal({"frmOpzioni", "frmUtenti"}, aperte.Select(Function(f) f.GetType().Name))
+        Assert.All(aperte, Sub(f) Assert.True(f.IsDisposed))
+    End Sub
+
+    <Fact>
     Public Sub OpzioniUtente_AreSavedAndProposedInANewRow()
         Call New Sottoconti().Insert("CASSA", "Cassa")
         Call New Sottoconti().Insert("BANCA", "Banca")

@@ -19,6 +19,7 @@ Public Class RegistrationHelper
         'Mostro il form dei dati
         Dim frm As New frmAttivazioneDati(parametriAttivazione, True, True, "")
         Dim result As Windows.Forms.DialogResult = frm.ShowDialog()
+        frm.Dispose()
 
         Select Case result
             Case Windows.Forms.DialogResult.Retry
@@ -59,6 +60,7 @@ Public Class RegistrationHelper
             'Mostro se richiedere le chiavi di attivazione.
             Dim frm As New frmAttivazioneRichiesta(dataScadenzaTrial)
             Dim result As Windows.Forms.DialogResult = frm.ShowDialog()
+            frm.Dispose()
             If result = Windows.Forms.DialogResult.Yes Then
                 'Ha risposto di si al messaggio, allora tento di mostrare la form di richiesta
                 RichiediCodiciAttivazione(parametriAttivazione, nomeFileDateExpires, IdUnivocoPc, nomeFileChiave, dataScadenzaTrial, passwordWebService)
@@ -121,6 +123,7 @@ Public Class RegistrationHelper
             parametriAttivazione.IsInDemoMode = True
             parametriAttivazione.ExpirationDateDemo = dataScadenza
         End If
+        frm.Dispose()
     End Sub
 
     Public Function AggiornaCodiciAttivazione(ByRef parametriAttivazione As ParametriAttivazione, ByRef errorMessage As String) As Boolean
@@ -185,6 +188,7 @@ Public Class RegistrationHelper
 
             Dim frm As New frmAttivazioneDati(parametriAttivazione, False, False, titoloFormCodiciAttivazione)
             frm.ShowDialog()
+            frm.Dispose()
 
             'Verifica dei codici
             VerificaCodiciAttivazione(parametriAttivazione, nomeFileDateExpires, IdUnivocoPc)

@@ -768,6 +768,7 @@ Public Class frmMainForm
                     Me._parametriGriglie.ApplicaCustomSettingsDataGridView(_parametriUtente.nomeUtente, Me.dgDati, identificativo)
 
                 End If
+                frmParGrid.Dispose()
 
         End Select
 
@@ -875,6 +876,7 @@ Public Class frmMainForm
             CaricaSottoconti(Me.tscSottoconto.ComboBox)
 
         End If
+        frmOpz.Dispose()
 
     End Sub
 
@@ -893,6 +895,7 @@ Public Class frmMainForm
             CaricaParametriUtente()
 
         End If
+        frmOpzioniRif.Dispose()
 
     End Sub
 
@@ -901,6 +904,7 @@ Public Class frmMainForm
 
         frmAbt = New frmAbout(_parametriAttivazione)
         frmAbt.ShowDialog()
+        frmAbt.Dispose()
     End Sub
 
 
@@ -940,6 +944,7 @@ Public Class frmMainForm
             ' Questo metodo è utile nel caso in cui la frmMainForm deve eventualmente essere chiusa caso di download
             ' di un aggiornamento, non verrà possibile azionare nuovamente download asyncrono
             asd.ShowDialog()
+            asd.Dispose()
 
         Else
 
@@ -982,6 +987,7 @@ Public Class frmMainForm
         ' Questo metodo è utile nel caso in cui la form Main deve eventualmente essere chiusa caso di download
         ' di un aggiornamento, non verrà possibile azionare nuovamente download asyncrono
         downloadState.ShowDialog()
+        downloadState.Dispose()
 
 
     End Sub
@@ -1011,6 +1017,7 @@ Public Class frmMainForm
             End If
 
         End If
+        frmChangePsw.Dispose()
 
     End Sub
 
@@ -1131,6 +1138,7 @@ Public Class frmMainForm
                                                       _parametriAttivazione.RagioneSociale, _parametriAttivazione.PartitaIVA, testoElaboratoPresso,
                                                       _parametriUtente.numeroDecimaliImporti,
                                                       Me)
+        anteprimaDiStampa.Dispose()
     End Sub
 
 

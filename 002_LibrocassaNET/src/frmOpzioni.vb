@@ -93,6 +93,7 @@ Public Class frmOpzioni
             ret = .DialogResult
 
             If ret = DialogResult.OK Then CaricaUtenti(cbUtenti, .txtUtente.Text)
+            .Dispose()
         End With
 
     End Sub
@@ -113,6 +114,7 @@ Public Class frmOpzioni
             ret = .DialogResult
 
             If ret = DialogResult.OK Then CaricaUtenti(cbUtenti, .txtUtente.Text)
+            .Dispose()
         End With
     End Sub
 
@@ -147,6 +149,7 @@ Public Class frmOpzioni
             If ret = DialogResult.OK Then
                 CaricaCodiciIVA(cbCodiciIVA, .txtCodiceIVA.Text)
             End If
+            .Dispose()
         End With
     End Sub
 
@@ -190,6 +193,7 @@ Public Class frmOpzioni
             If ret = DialogResult.OK Then
                 CaricaCodiciIVA(cbCodiciIVA, .txtCodiceIVA.Text)
             End If
+            .Dispose()
         End With
     End Sub
 #End Region
@@ -218,6 +222,7 @@ Public Class frmOpzioni
             If ret = DialogResult.OK Then
                 CaricaSottoconti(cbSottoconti, .txtSottoconto.Text)
             End If
+            .Dispose()
         End With
 
     End Sub
@@ -261,6 +266,7 @@ Public Class frmOpzioni
                 CaricaSottoconti(cbSottoconti, .txtSottoconto.Text)
             End If
 
+            .Dispose()
         End With
 
 

@@ -16,6 +16,11 @@ Public Module ModMain
         ' formats, follows Italian rules: comma for decimals, dot for thousands.
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("it-IT")
 
+        ' Mono ends the program, or takes its windows, at an exception that a command leaves
+        ' unhandled (for example Process.Start of a document, which it hands to no program): the
+        ' user gets the usual message instead and goes on where they were.
+        AddHandler Application.ThreadException, Sub(sender, e) MsgBox(e.Exception.Message, MsgBoxStyle.Information, "LibrocassaNET")
+
         Dim connectionHelper As ConnectionHelper
 
         Dim loginForm As frmLogin
@@ -73,6 +78,7 @@ Public Module ModMain
             With parametriUtente
                 .nomeUtente = loginForm.txtUtente.Text
                 .password = loginForm.txtPassword.Text
+                loginForm.Dispose()
 
                 Application.Run(New frmMainForm(parametriUtente, parametriAttivazione))
 
