@@ -164,9 +164,10 @@ Public Class TextBoxNumeric
 
     Private Sub NumericTextBox_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 
-        ' One-shot flag: the next key is swallowed and the flag is cleared.
+        ' One-shot flag: the next key is swallowed and the flag is cleared. Its character, which
+        ' the grid forwards next, is not suppressed: .NET would drop only characters queued to this
+        ' box, but Mono drops the next character whatever its source.
         If _mustSuppressFirstKey Then
-            e.SuppressKeyPress = True
             e.Handled = True
             _mustSuppressFirstKey = False
             Exit Sub
@@ -411,7 +412,9 @@ Public Class TextBoxNumeric
 
                 Select Case Text.Length
                     Case ct_leng
-                        Me.SelectionStart = cpos + 1
+                        ' A digit typed just before the separator of "0,xx" replaces the zero: the
+                        ' caret stays before the separator.
+                        Me.SelectionStart = If(cpos = testoIntero.Length, cpos, cpos + 1)
                     Case ct_leng + 1
                         Me.SelectionStart = cpos + 1
                     Case ct_leng + 2

@@ -19,6 +19,7 @@ Friend Class TextBoxNumericEditEditingControl
     ''' individua il numero di riga
     ''' </summary>
     Dim rowIndexNum As Integer
+    Dim preparedForEdit As Boolean = False
 
     ''' <summary>
     ''' Individua il tasto premuto per iniziare la modifica
@@ -59,6 +60,12 @@ Friend Class TextBoxNumericEditEditingControl
             Return CType(Me.TextFormatted, String).Replace(nw, "")
         End Get
         Set(ByVal value As Object)
+            ' Mono sets the value once more after PrepareEditingControlForEdit (.NET before it), which
+            ' would undo the text and caret that the start key prepared: that late set is passed over.
+            If preparedForEdit Then
+                preparedForEdit = False
+                Exit Property
+            End If
             ' Only strings are accepted; any other type throws InvalidCastException.
             If TypeOf value Is String Then
                 Me.TextFormatted = value
@@ -215,6 +222,12 @@ Friend Class TextBoxNumericEditEditingControl
             Case Else
                 MustSuppressFirstKey = False
         End Select
+        preparedForEdit = True
+    End Sub
+
+    Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
+        preparedForEdit = False
+        MyBase.OnKeyDown(e)
     End Sub
 
     ''' <summary>
