@@ -296,7 +296,11 @@ Public Class ToolbarDataGridView
         ' The placeholder row is skipped. The label and buttons are refreshed through the
         ' RowsRemoved handler, not here.
         For Each dgr In _dataGridViewCollegata.SelectedRows
-            If Not dgr.IsNewRow Then
+            If Not dgr.IsNewRow AndAlso _dataGridViewCollegata.DataSource IsNot Nothing Then
+                ' Mono's Rows.Remove takes a bound row from view only (.NET deletes its item too):
+                ' the item is deleted through the binding, as the Delete key does.
+                CType(_dataGridViewCollegata.BindingContext(_dataGridViewCollegata.DataSource, _dataGridViewCollegata.DataMember), CurrencyManager).RemoveAt(dgr.Index)
+            ElseIf Not dgr.IsNewRow Then
                 _dataGridViewCollegata.Rows.Remove(dgr)
             End If
         Next
@@ -352,7 +356,9 @@ Public Class ToolbarDataGridView
             Else
                 tsControlliDatagridview.Items("tslPosition").Text = "0 di 0"
             End If
-            If _dataGridViewCollegata.CurrentCell IsNot Nothing Then
+            ' While Mono removes the row of the current cell, the cell is still current, with no
+            ' column.
+            If _dataGridViewCollegata.CurrentCell IsNot Nothing AndAlso _dataGridViewCollegata.CurrentCell.ColumnIndex >= 0 Then
                 ' The status bar receives the current column's ToolTipText as a hint for that
                 ' column.
                 SetStatusStripText(_dataGridViewCollegata.Columns(_dataGridViewCollegata.CurrentCell.ColumnIndex).ToolTipText)
