@@ -85,10 +85,16 @@ Public Class LicenceTests
     End Sub
 
     <Fact>
-    Public Sub ScaricaAggiornamenti_DownloadsTheParameterIntoTemp()
-        _form.EseguiComando("Scarica aggiornamenti")
-        Assert.Contains(_driver.Messages, Function(m) m.Contains("'Comando download aggiornamenti'"))
+    Public Sub AggiornamentiETeleassistenza_FindTheirSettingOnANewDatabase()
+        For Each comando As String In {"Comando download aggiornamenti", "Comando teleassistenza"}
+            Dim valore As String = ""
+            Assert.True(New Parametri().GetValoreUtenteOGlobale(Utilities.GetClientName(), comando, valore, "", False))
+            Assert.StartsWith("http://127.0.0.1:8731/", valore)
+        Next
+    End Sub
 
+    <Fact>
+    Public Sub ScaricaAggiornamenti_DownloadsTheParameterIntoTemp()
         Using web As New HttpListener
             web.Prefixes.Add("http://127.0.0.1:8733/")
             web.Start()

@@ -291,6 +291,10 @@ Public Class AsyncDownloader
         UpdateTitolo(0)
         If AutoStart Then
             btnStartDownload_Click(Nothing, Nothing)
+            ' A download that starts by itself and cannot start (the failure is told) leaves the
+            ' window nothing to show: it closes, as a window with no title bar cannot be closed
+            ' otherwise.
+            If client Is Nothing Then Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
         End If
 
     End Sub

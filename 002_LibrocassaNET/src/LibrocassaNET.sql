@@ -64,3 +64,10 @@ CREATE TABLE ParametriGriglie (
 
 INSERT INTO Utenti (Utente, [Password], NomeCompleto, IndTipologia, TS)
 VALUES ('admin', '', 'Amministratore', 1, '2026-01-01 00:00:00');
+
+-- Where "Scarica aggiornamenti" and "Avvia software di teleassistenza" download from: the download
+-- site's stand-in on this machine (stubs/LicenceServer).
+INSERT INTO Parametri (Utente, Parametro, Valore, TS)
+VALUES ('UtenteGlobale', 'Comando download aggiornamenti', 'http://127.0.0.1:8731/LicenceServer/download/SetupLibrocassaNET.exe', '2026-01-01 00:00:00');
+INSERT INTO Parametri (Utente, Parametro, Valore, TS)
+VALUES ('UtenteGlobale', 'Comando teleassistenza', 'http://127.0.0.1:8731/LicenceServer/download/Teleassistenza.exe', '2026-01-01 00:00:00');

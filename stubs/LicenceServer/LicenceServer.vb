@@ -1,7 +1,9 @@
 ' Stand-in for the licence web service (SOAP 1.1, contract ServiceReference1.UtilSoap), which
 ' cannot be had: a plain server on this machine that refuses every request. It answers the
 ' operations LibrocassaNET calls with a refusal the program already recognizes, so the program
-' stays in demo mode; any other operation gets a SOAP fault.
+' stays in demo mode; any other operation gets a SOAP fault. It stands in for the vendor's
+' download site too: GET download/SetupLibrocassaNET.exe and download/Teleassistenza.exe give the
+' stand-in of the update installer and of the remote-assistance program (stubs/Downloads).
 Imports System.IO
 Imports System.Net
 Imports System.Text
@@ -40,6 +42,10 @@ Public Class LicenceServer
         End Try
         _listener.BeginGetContext(AddressOf Rispondi, Nothing)
 
+        If context.Request.HttpMethod = "GET" Then
+            Scarica(context)
+            Exit Sub
+        End If
         Dim action As String = If(context.Request.Headers("SOAPAction"), "").Trim(""""c)
         Dim operazione As String = action.Substring(action.LastIndexOf("/"c) + 1)
         Dim soap As XNamespace = "http://schemas.xmlsoap.org/soap/envelope/"
@@ -59,10 +65,29 @@ Public Class LicenceServer
         Console.WriteLine("{0:HH:mm:ss} {1}: refused", Now, operazione)
     End Sub
 
+    Private Shared ReadOnly Scaricabili As String() = {"SetupLibrocassaNET.exe", "Teleassistenza.exe"}
+
+    ''' <summary>
+    ''' Sends DownloadStandIn.exe, built beside this server, for each of the downloads it stands for.
+    ''' </summary>
+    Private Sub Scarica(ByVal context As HttpListenerContext)
+        Dim nome As String = context.Request.Url.Segments.Last()
+        If context.Request.Url.Segments.Reverse().Skip(1).FirstOrDefault() = "download/" AndAlso Scaricabili.Contains(nome) Then
+            Dim contenuto As Byte() = File.ReadAllBytes(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DownloadStandIn.exe"))
+            context.Response.ContentType = "application/octet-stream"
+            context.Response.ContentLength64 = contenuto.Length
+            context.Response.OutputStream.Write(contenuto, 0, contenuto.Length)
+        Else
+            context.Response.StatusCode = 404
+        End If
+        context.Response.Close()
+        Console.WriteLine("{0:HH:mm:ss} GET {1}: {2}", Now, context.Request.Url.AbsolutePath, context.Response.StatusCode)
+    End Sub
+
     Public Shared Sub Main(ByVal args() As String)
         Dim address As String = If(args.Length > 0, args(0), DefaultAddress)
         Dim server As New LicenceServer(address)
-        Console.WriteLine("Licence server stand-in at {0}, refusing every request. Ctrl+C ends it.", address)
+        Console.WriteLine("Licence server stand-in at {0}, refusing every request and serving {0}download/{1}. Ctrl+C ends it.", address, String.Join(", ", Scaricabili))
         Threading.Thread.Sleep(Threading.Timeout.Infinite)
     End Sub
 
