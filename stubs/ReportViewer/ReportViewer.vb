@@ -160,7 +160,10 @@ Public Class LocalReport
     End Function
 
     Private Function Pdf() As Byte()
-        Dim text As New StringBuilder("BT /F1 9 Tf 11 TL 30 810 Td ")
+        ' A landscape page, and Courier (0.6 em wide) no larger than 9 points and small enough for
+        ' the longest line to fit between the margins.
+        Dim corpo As Double = Math.Min(9, (842 - 60) / (0.6 * Math.Max(1, Lines().Max(Function(l) l.Length))))
+        Dim text As New StringBuilder(String.Format(Globalization.CultureInfo.InvariantCulture, "BT /F1 {0:0.##} Tf {1:0.##} TL 30 565 Td ", corpo, corpo * 1.2))
         For Each line As String In Lines()
             text.Append("(" & line.Replace("\", "\\").Replace("(", "\(").Replace(")", "\)") & ") Tj T* ")
         Next
@@ -168,7 +171,7 @@ Public Class LocalReport
         Dim objects As String() = {
             "<< /Type /Catalog /Pages 2 0 R >>",
             "<< /Type /Pages /Kids [3 0 R] /Count 1 >>",
-            "<< /Type /Page /Parent 2 0 R /MediaBox [0 0 595 842] /Contents 4 0 R /Resources << /Font << /F1 5 0 R >> >> >>",
+            "<< /Type /Page /Parent 2 0 R /MediaBox [0 0 842 595] /Contents 4 0 R /Resources << /Font << /F1 5 0 R >> >> >>",
             "<< /Length " & Latin1.GetByteCount(text.ToString()) & " >>" & vbLf & "stream" & vbLf & text.ToString() & vbLf & "endstream",
             "<< /Type /Font /Subtype /Type1 /BaseFont /Courier /Encoding /WinAnsiEncoding >>"}
         Dim pdfText As New StringBuilder("%PDF-1.4" & vbLf)
@@ -187,19 +190,40 @@ Public Class LocalReport
     End Function
 
     ''' <summary>
-    ''' The page drawn as text on white.
+    ''' The page drawn as text on white, landscape.
     ''' </summary>
     Friend Function Pagina() As Bitmap
-        Dim page As New Bitmap(827, 1169)
-        Using g As Graphics = Graphics.FromImage(page), font As New Font(FontFamily.GenericMonospace, 9)
+        Dim page As New Bitmap(1169, 827)
+        Using g As Graphics = Graphics.FromImage(page)
             g.Clear(Color.White)
-            Dim y As Single = 30
-            For Each line As String In Lines()
-                g.DrawString(line, font, Brushes.Black, 30, y)
-                y += font.GetHeight(g) + 2
-            Next
+            DisegnaRighe(g, Lines(), page.Width)
         End Using
         Return page
+    End Function
+
+    ''' <summary>
+    ''' Draws the lines from 30 pixels in, one character at a time at a fixed pitch, so that each
+    ''' character keeps the monospaced width (no ligature moves the columns), in a monospaced font no
+    ''' larger than 9 points and small enough for the longest line to fit the width. Returns the
+    ''' size drawn.
+    ''' </summary>
+    Friend Shared Function DisegnaRighe(ByVal g As Graphics, ByVal righe As List(Of String), ByVal larghezza As Integer) As Size
+        Dim colonne As Integer = Math.Max(1, righe.Max(Function(r) r.Length))
+        Dim passo As Single
+        Using prova As New Font(FontFamily.GenericMonospace, 9)
+            passo = g.MeasureString(New String("0"c, 100), prova, PointF.Empty, StringFormat.GenericTypographic).Width / 100
+        End Using
+        Using font As New Font(FontFamily.GenericMonospace, Math.Min(9.0F, 9.0F * (larghezza - 60) / (passo * colonne)))
+            passo = g.MeasureString(New String("0"c, 100), font, PointF.Empty, StringFormat.GenericTypographic).Width / 100
+            Dim y As Single = 30
+            For Each riga As String In righe
+                For i As Integer = 0 To riga.Length - 1
+                    g.DrawString(riga(i), font, Brushes.Black, 30 + i * passo, y, StringFormat.GenericTypographic)
+                Next
+                y += font.GetHeight(g) + 2
+            Next
+            Return New Size(CInt(60 + colonne * passo), CInt(y + 30))
+        End Using
     End Function
 
     Private Function Immagine(ByVal deviceInfo As String, ByRef mimeType As String, ByRef fileNameExtension As String) As Byte()
@@ -234,8 +258,39 @@ Public Class ReportViewer
     Inherits UserControl
 
     Private ReadOnly _localReport As New LocalReport
-    Private ReadOnly _testo As New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both, .WordWrap = False, .Dock = DockStyle.Fill, .TabStop = False,
-                                                 .Font = New Font(FontFamily.GenericMonospace, 9), .BackColor = Color.White}
+    Private ReadOnly _testo As New Pagina With {.Dock = DockStyle.Fill}
+
+    ''' <summary>
+    ''' The page on the screen: its lines drawn as in the pictures, at 9 points, scrolling; Text
+    ''' holds them too.
+    ''' </summary>
+    Private Class Pagina
+        Inherits Panel
+
+        Public Sub New()
+            AutoScroll = True
+            BackColor = Color.White
+            DoubleBuffered = True
+        End Sub
+
+        Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
+            Using g As Graphics = CreateGraphics()
+                AutoScrollMinSize = LocalReport.DisegnaRighe(g, Righe(), Integer.MaxValue)
+            End Using
+            Invalidate()
+            MyBase.OnTextChanged(e)
+        End Sub
+
+        Private Function Righe() As List(Of String)
+            Return Text.Split({vbCrLf}, StringSplitOptions.None).ToList()
+        End Function
+
+        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+            e.Graphics.TranslateTransform(AutoScrollPosition.X, AutoScrollPosition.Y)
+            LocalReport.DisegnaRighe(e.Graphics, Righe(), Integer.MaxValue)
+            MyBase.OnPaint(e)
+        End Sub
+    End Class
 
     Public Event RenderingComplete(ByVal sender As Object, ByVal e As RenderingCompleteEventArgs)
 
