@@ -296,11 +296,12 @@ Public Class ToolbarDataGridView
         ' The placeholder row is skipped. The label and buttons are refreshed through the
         ' RowsRemoved handler, not here.
         For Each dgr In _dataGridViewCollegata.SelectedRows
-            If Not dgr.IsNewRow AndAlso _dataGridViewCollegata.DataSource IsNot Nothing Then
+            If dgr.IsNewRow Then Continue For
+            If _dataGridViewCollegata.DataSource IsNot Nothing Then
                 ' Mono's Rows.Remove takes a bound row from view only (.NET deletes its item too):
                 ' the item is deleted through the binding, as the Delete key does.
                 CType(_dataGridViewCollegata.BindingContext(_dataGridViewCollegata.DataSource, _dataGridViewCollegata.DataMember), CurrencyManager).RemoveAt(dgr.Index)
-            ElseIf Not dgr.IsNewRow Then
+            Else
                 _dataGridViewCollegata.Rows.Remove(dgr)
             End If
         Next
