@@ -68,6 +68,14 @@ Public Class DataTests
         Assert.False(result.HasErrors)
         Assert.False(flussi.ExistsID(2))
         Assert.True(flussi.ExistsID(1))
+
+        ' A row whose ID was changed is found under the ID it had.
+        dt = flussi.GetDataByCampiRicerca(2026, 12, "")
+        dt.Rows(0)("ID") = 10
+        result = flussi.SalvaDati(dt.GetChanges(), "admin")
+        Assert.False(result.HasErrors)
+        Assert.Equal("Incasso", flussi.GetDataByID(10)(0).Operazione)
+        Assert.False(flussi.ExistsID(1))
     End Sub
 
     <Fact>
@@ -118,6 +126,52 @@ Public Class DataTests
         Assert.True(parametri.GetValoreUtenteOGlobale("rossi", "Sottoconto proposto", valore, errore, False))
         Assert.Equal("POSTA", valore)
         Assert.Equal("CASSA", parametri.GetValore("bianchi", "Sottoconto proposto", "CASSA"))
+
+        ' An update finds the row under its key as read, and refuses a TS older than the stored one.
+        Dim ts As Date = parametri.GetTS("rossi", "Sottoconto proposto")
+        Assert.Null(parametri.Update("rossi", "Sottoconto proposto", "rossi", "Sottoconto proposto", "CASSA", ts.AddMinutes(-1)))
+        Assert.Contains("modificato", parametri.ValidationErrors("Errore generico"))
+        Assert.NotNull(parametri.Update("rossi", "Sottoconto proposto", "bianchi", "Sottoconto proposto", "BANCA", ts))
+        Assert.Equal("BANCA", parametri.GetValore("bianchi", "Sottoconto proposto"))
+        Assert.False(parametri.ExistsParametro("rossi", "Sottoconto proposto"))
+    End Sub
+
+    <Fact>
+    Public Sub ParametriGriglie_UpdateAndDeleteCheckTheTSOfTheirOwnColumn()
+        Dim griglie As New ParametriGriglie
+        Assert.NotNull(griglie.Insert("admin", "frmMainForm.dgDati", "Entrate", 0, "", False, True, 100, ""))
+        Thread.Sleep(1100)
+        Assert.NotNull(griglie.Insert("admin", "frmMainForm.dgDati", "Uscite", 1, "", False, True, 100, ""))
+        Dim ts As Date = griglie.GetDataByNomeColonna("admin", "frmMainForm.dgDati", "Uscite")(0).TS
+        Assert.Null(griglie.Update("admin", "frmMainForm.dgDati", "Uscite", "admin", "frmMainForm.dgDati", "Uscite", 1, "Spese", False, True, 90, "", ts.AddMinutes(-1)))
+        Assert.Contains("modificato", griglie.ValidationErrors("Errore generico"))
+        Assert.NotNull(griglie.Update("admin", "frmMainForm.dgDati", "Uscite", "rossi", "frmMainForm.dgDati", "Uscite", 1, "Spese", False, True, 90, "", ts))
+        Dim colonna As dsLibrocassaNET.ParametriGriglieRow = griglie.GetDataByNomeColonna("rossi", "frmMainForm.dgDati", "Uscite")(0)
+        Assert.Equal("Spese", colonna.EtichettaPersonalizzata)
+        Assert.False(griglie.ExistsNomeColonna("admin", "frmMainForm.dgDati", "Uscite"))
+
+        Assert.NotNull(griglie.Insert("admin", "frmMainForm.dgDati", "Uscite", 1, "", False, True, 100, ""))
+        ts = griglie.GetDataByNomeColonna("admin", "frmMainForm.dgDati", "Uscite")(0).TS
+        Assert.True(griglie.Delete("admin", "frmMainForm.dgDati", "Uscite", ts))
+        Assert.True(griglie.ExistsNomeColonna("admin", "frmMainForm.dgDati", "Entrate"))
+    End Sub
+
+    <Fact>
+    Public Sub ParametriGriglie_SalvaDatiMarksTheColumnWithAnError()
+        Dim griglie As New ParametriGriglie
+        Dim dt As DataTable = griglie.GetEmptyDataTable()
+        For Each nome As String In {"Entrate", ""}
+            Dim dr As DataRow = dt.NewRow()
+            dr("NomeColonna") = nome
+            dr("Posizione") = dt.Rows.Count
+            dr("Visibile") = True
+            dr("Larghezza") = 100
+            dt.Rows.Add(dr)
+        Next
+        Dim result As DataTable = griglie.SalvaDati("admin", "frmMainForm.dgDati", New List(Of String), dt)
+        Assert.Contains("Campo obbligatorio", result.Rows(1).RowError)
+        Assert.Equal(DBNull.Value, result.Rows(0)("TS"))
+        Assert.True(griglie.ExistsNomeColonna("admin", "frmMainForm.dgDati", "Entrate"))
     End Sub
 
     <Fact>
@@ -125,15 +179,26 @@ Public Class DataTests
         Dim utenti As New Utenti
         Assert.NotNull(utenti.Insert("rossi", "segreta", "Mario Rossi", Utenti.TipologieUtenti.utentiStandard))
         Assert.Null(utenti.Insert("rossi", "altra", "Doppio", 0))
-        Assert.Equal("segreta", utenti.GetPassword("rossi"))
+        ' Passwords are stored hashed, each with its own salt.
+        Assert.DoesNotContain("segreta", utenti.GetPassword("rossi"))
+        Assert.True(utenti.VerificaPassword("rossi", "segreta"))
         Assert.Equal(1, utenti.SetPassword("rossi", "nuova"))
-        Assert.Equal("nuova", utenti.GetPassword("rossi"))
+        Assert.True(utenti.VerificaPassword("rossi", "nuova"))
+        Assert.False(utenti.VerificaPassword("rossi", "segreta"))
+        Assert.NotNull(utenti.Insert("bianchi", "nuova", "Anna Bianchi", 0))
+        Assert.NotEqual(utenti.GetPassword("rossi"), utenti.GetPassword("bianchi"))
+        ' A password stored as typed, before passwords were hashed, still opens.
+        Assert.True(utenti.VerificaPassword("admin", ""))
+        Assert.False(utenti.VerificaPassword("admin", "x"))
+
         Dim ts As Date = utenti.GetDataByUtente("rossi")(0).TS
-        Assert.NotNull(utenti.Update("rossi", "rossi", "nuova", "Mario Rossi", Utenti.TipologieUtenti.amministratori, ts))
-        Assert.Equal(Utenti.TipologieUtenti.amministratori, CType(utenti.GetTipologiaUtente("rossi"), Utenti.TipologieUtenti))
-        Assert.False(utenti.Delete("rossi", ts.AddDays(-1)))
-        Assert.True(utenti.Delete("rossi", utenti.GetDataByUtente("rossi")(0).TS))
+        Assert.NotNull(utenti.Update("rossi", "verdi", "nuova", "Mario Rossi", Utenti.TipologieUtenti.amministratori, ts))
         Assert.False(utenti.ExistsUtente("rossi"))
+        Assert.Equal(Utenti.TipologieUtenti.amministratori, CType(utenti.GetTipologiaUtente("verdi"), Utenti.TipologieUtenti))
+        Assert.True(utenti.VerificaPassword("verdi", "nuova"))
+        Assert.False(utenti.Delete("verdi", ts.AddDays(-1)))
+        Assert.True(utenti.Delete("verdi", utenti.GetDataByUtente("verdi")(0).TS))
+        Assert.False(utenti.ExistsUtente("verdi"))
         Assert.Equal(Utenti.TipologieUtenti.amministratori, CType(utenti.GetTipologiaUtente("admin"), Utenti.TipologieUtenti))
     End Sub
 
@@ -147,6 +212,10 @@ Public Class DataTests
         Dim ts As Date = sottoconti.GetDataBySottoconto("CASSA")(0).TS
         Assert.NotNull(sottoconti.Update("CASSA", "CASSA", "Cassa", ts))
         Assert.Equal("Cassa", sottoconti.GetDescrizione("CASSA"))
+        Assert.NotNull(sottoconti.Update("CASSA", "CONTANTI", "Cassa", sottoconti.GetDataBySottoconto("CASSA")(0).TS))
+        Assert.False(sottoconti.ExistsSottoconto("CASSA"))
+        Assert.NotNull(sottoconti.Update("CONTANTI", "CASSA", "Cassa", sottoconti.GetDataBySottoconto("CONTANTI")(0).TS))
+        ts = sottoconti.GetDataBySottoconto("CASSA")(0).TS
         Dim elenco As DataTable = sottoconti.GetElencoSottocontiAllowEmpty("Tutti")
         Assert.Equal({"Tutti", "Banca", "Cassa"}, From r As DataRow In elenco.Rows Select CStr(r("Descrizione")))
         Assert.False(sottoconti.Delete("CASSA", ts.AddMinutes(-1)))
@@ -162,8 +231,10 @@ Public Class DataTests
         Assert.Null(codici.Update("22", "22", "Ordinaria", 22D, codice.TS.AddHours(-1)))
         Assert.NotNull(codici.Update("22", "22", "Ordinaria", 22.5D, codice.TS))
         Assert.Equal(22.5D, codici.GetDataByCampiRicerca("22", "")(0).AliquotaIVA)
-        Assert.Equal({"", "22", "4"}, From r As DataRow In codici.GetElencoCodiciIVAAllowEmpty().Rows Select CStr(r("CodiceIVA")))
-        Assert.Equal(1, codici.DeleteByCodiceIVA("4"))
+        Assert.NotNull(codici.Update("4", "4R", "Aliquota minima", 4D, codici.GetDataByCampiRicerca("4", "")(0).TS))
+        Assert.Equal(4D, codici.GetDataByCampiRicerca("4R", "")(0).AliquotaIVA)
+        Assert.Equal({"", "22", "4R"}, From r As DataRow In codici.GetElencoCodiciIVAAllowEmpty().Rows Select CStr(r("CodiceIVA")))
+        Assert.Equal(1, codici.DeleteByCodiceIVA("4R"))
     End Sub
 
     <Fact>

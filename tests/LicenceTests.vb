@@ -137,6 +137,57 @@ Public Class LicenceTests
     End Sub
 
     <Fact>
+    Public Sub Download_OfUntoldSizeCompletesAndAFailedOneIsInterrupted()
+        Using web As New HttpListener
+            web.Prefixes.Add("http://127.0.0.1:8734/")
+            web.Start()
+            Dim contenuto As Byte() = Text.Encoding.ASCII.GetBytes("aggiornamento")
+            ' Each file is sent without its size; errore.exe is there when it is looked for, and the
+            ' server fails when it is downloaded.
+            Dim richiesteErrore As Integer = 0
+            Dim servi = Sub()
+                            Try
+                                Do
+                                    Dim context As HttpListenerContext = web.GetContext()
+                                    If context.Request.Url.AbsolutePath.EndsWith("errore.exe") Then richiesteErrore += 1
+                                    If richiesteErrore = 2 Then
+                                        context.Response.StatusCode = 500
+                                    Else
+                                        context.Response.OutputStream.Write(contenuto, 0, contenuto.Length)
+                                    End If
+                                    context.Response.Close()
+                                Loop
+                            Catch ex As HttpListenerException
+                                ' The test is over and closed the listener.
+                            End Try
+                        End Sub
+            Dim server As New Thread(servi) With {.IsBackground = True}
+            server.Start()
+            Dim errori As New List(Of Exception)
+            Dim registra As ThreadExceptionEventHandler = Sub(sender, e) errori.Add(e.Exception)
+            AddHandler Application.ThreadException, registra
+            Try
+                For Each nome As String In {"senza-dimensione.exe", "errore.exe"}
+                    Using downloader As New AsyncDownloader("http://127.0.0.1:8734/" & nome, Accanto("Temp/" & nome), True, False, False, False, _form)
+                        downloader.Show()
+                        Dim messaggi As Integer = _driver.Messages.Count
+                        Campo(Of Button)(downloader, "btnStartDownload").PerformClick()
+                        Dim limite As Date = Now.AddSeconds(10)
+                        Do While _driver.Messages.Count = messaggi AndAlso Now < limite
+                            Application.DoEvents()
+                            Thread.Sleep(20)
+                        Loop
+                    End Using
+                Next
+            Finally
+                RemoveHandler Application.ThreadException, registra
+            End Try
+            Assert.Empty(errori)
+            Assert.Equal({"Download del file 'senza-dimensione.exe' completato.", "Download del file 'errore.exe' interrotto."}, _driver.Messages)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Manuale_IsLookedUpBesideTheProgram()
         Dim manuale As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Manuale - LibrocassaNET.doc")
         Assert.StartsWith("{\rtf1", File.ReadAllText(manuale))

@@ -74,10 +74,30 @@ Public Class OptionsTests
 
         Assert.Equal("Conto BANCA", New Sottoconti().GetDescrizione("BANCA"))
         Assert.Equal(22D, New CodiciIVA().GetDataByCampiRicerca("22", "")(0).AliquotaIVA)
-        Assert.Equal("segreta", New Utenti().GetPassword("rossi"))
+        Assert.DoesNotContain("segreta", New Utenti().GetPassword("rossi"))
+        Assert.True(New Utenti().VerificaPassword("rossi", "segreta"))
         Dim elenco As ComboBox = Campo(Of ToolStripComboBox)(_form, "tscSottoconto").ComboBox
         Assert.Equal({"Tutti", "Conto BANCA", "Conto CASSA"}, From r As DataRowView In elenco.Items Select CStr(r("Descrizione")))
         Assert.Empty(_driver.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub OpzioniGenerali_AUserEditedKeepsItsPassword()
+        Call New Utenti().Insert("rossi", "segreta", "Mario Rossi", Utenti.TipologieUtenti.utentiStandard)
+        _driver.OnForm = Sub(f)
+                             Select Case f.GetType().Name
+                                 Case "frmOpzioni"
+                                     Campo(Of ComboBox)(f, "cbUtenti").SelectedValue = "rossi"
+                                     Clic(f, "btnModSoggetto")
+                                     Clic(f, "btnOK")
+                                 Case "frmUtenti"
+                                     Scrivi(f, "txtDescrizioneUtente", "Mario Rossi jr")
+                                     Clic(f, "bntConferma")
+                             End Select
+                         End Sub
+        Apri("admin").EseguiComando("Opzioni generali ...")
+        Assert.Equal("Mario Rossi jr", New Utenti().GetNomeCompleto("rossi"))
+        Assert.True(New Utenti().VerificaPassword("rossi", "segreta"))
     End Sub
 
     <Fact>
@@ -199,7 +219,19 @@ Public Class OptionsTests
         Assert.Contains("vecchia password non coincide", _driver.Messages(0))
         Assert.Contains("nuova password non coincide", _driver.Messages(1))
         Assert.Contains("eseguita con successo", _driver.Messages(2))
-        Assert.Equal("nuova", New Utenti().GetPassword("admin"))
+        Assert.True(New Utenti().VerificaPassword("admin", "nuova"))
+
+        ' The new password is the one to give at the next change.
+        _driver.OnForm = Sub(f)
+                             Scrivi(f, "txtOldPassword", "nuova")
+                             Scrivi(f, "txtNewPassword", "terza")
+                             Scrivi(f, "txtNewPasswordRepeat", "terza")
+                             Clic(f, "OK")
+                             If f.DialogResult = DialogResult.None Then Clic(f, "Cancel")
+                         End Sub
+        _form.EseguiComando("Modifica password utente corrente")
+        Assert.Contains("eseguita con successo", _driver.Messages(3))
+        Assert.True(New Utenti().VerificaPassword("admin", "terza"))
     End Sub
 
     ''' <summary>

@@ -64,7 +64,12 @@ Public Class StartTests
         Assert.Equal(50D, Totale("txtEntratePrec"))
         Assert.Equal(150D, Totale("txtSaldoTot"))
 
+        ' A row not yet saved is saved before another account or month is shown.
+        Dim riga As DataRow = tabella.NewRow()
+        Dim id As Integer = CInt(riga("ID"))
+        tabella.Rows.Add(riga)
         conto.ComboBox.SelectedValue = ""
+        Assert.True(New FlussiCassa().ExistsID(id))
         Campo(Of ToolStripComboBox)(_form, "tscMese").SelectedIndex = meseScorso.Month - 1
         If meseScorso.Year <> Today.Year Then Campo(Of ToolStripComboBox)(_form, "tscAnno").SelectedIndex = 2
         Assert.Equal({3}, From r As DataRow In tabella.Rows Select CInt(r("ID")))
@@ -104,6 +109,19 @@ Public Class StartTests
         _form.EseguiComando("SALVA")
         Assert.False(New FlussiCassa().ExistsID(id))
         Assert.Equal(0D, Totale("txtSaldoTot"))
+    End Sub
+
+    <Fact>
+    Public Sub Totali_CountOnceARowSavedBeforeTheMonth()
+        Apri()
+        Dim tabella As DataTable = CType(Griglia.DataSource, DataTable)
+        Dim riga As DataRow = tabella.NewRow()
+        riga("DataReg") = New Date(Today.Year, Today.Month, 1).AddDays(-1)
+        riga("Entrate") = 30D
+        tabella.Rows.Add(riga)
+        _form.EseguiComando("SALVA")
+        Assert.Equal(30D, Totale("txtEntratePrec"))
+        Assert.Equal(30D, Totale("txtSaldoTot"))
     End Sub
 
     <Fact>
@@ -186,6 +204,15 @@ Public Class StartTests
             Assert.Equal(DialogResult.None, login.DialogResult)
             Assert.Contains(_driver.Messages, Function(m) m.Contains("non validi"))
             Campo(Of TextBox)(login, "txtPassword").Text = ""
+            Campo(Of Button)(login, "OK").PerformClick()
+            Assert.Equal(DialogResult.OK, login.DialogResult)
+        End Using
+        ' A user's password is checked against its stored hash.
+        Call New Utenti().Insert("rossi", "segreta", "Mario Rossi", 0)
+        Using login As New frmLogin
+            login.Show()
+            Campo(Of TextBox)(login, "txtUtente").Text = "rossi"
+            Campo(Of TextBox)(login, "txtPassword").Text = "segreta"
             Campo(Of Button)(login, "OK").PerformClick()
             Assert.Equal(DialogResult.OK, login.DialogResult)
         End Using

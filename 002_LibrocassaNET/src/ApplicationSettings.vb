@@ -28,14 +28,15 @@ Public Class ApplicationSettings
                 sm.Serialize(writer, Me)
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
+                Return False
             Finally
                 If writer IsNot Nothing Then
                     writer.Close()
                 End If
             End Try
         End If
-        ' Returns whether anything had changed, even if the write failed. The flag is never
-        ' cleared, so every later call rewrites the file.
+        ' Returns whether anything had changed and was written. The flag is never cleared, so
+        ' every later call rewrites the file.
         Return appSettingsChanged
     End Function
     Public Function LoadAppSettings() As Boolean

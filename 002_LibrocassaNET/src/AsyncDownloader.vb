@@ -193,6 +193,8 @@ Public Class AsyncDownloader
         End If
         Dim bytesReceived As Double = Double.Parse(e.BytesReceived.ToString())
         Dim totalBytes As Double = Double.Parse(e.TotalBytesToReceive.ToString())
+        ' A server that does not tell the size (-1) gives no percentage to show.
+        If totalBytes <= 0 Then Exit Sub
         Dim percentage As Double = bytesReceived / totalBytes * 100
         Dim percentageInt As Integer = Integer.Parse(Math.Truncate(percentage))
         Dim restoPari As Integer = percentageInt Mod 2
@@ -204,6 +206,8 @@ Public Class AsyncDownloader
     End Sub
 
     Private Sub client_DownloadCompleted(sender As Object, e As AsyncCompletedEventArgs)
+        ' A download that failed is told as interrupted: its file is neither complete nor run.
+        If e.Error IsNot Nothing Then downloadState = downloadStates.downloadBloccato
         If downloadState <> downloadStates.downloadBloccato Then
             downloadState = downloadStates.downloadCompletato
             If AutoCloseAfterDownload Then

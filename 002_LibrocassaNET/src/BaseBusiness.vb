@@ -36,7 +36,7 @@ Public Class BaseBusiness
         End If
         Dim controlName = FindControlNameByColumnName(columnName)
         If controlName <> "" Then
-            ValidationErrors.Remove(controlName)
+            ValidationControlsName.Remove(controlName)
         End If
     End Sub
     Public Sub RemoveAllErrors()

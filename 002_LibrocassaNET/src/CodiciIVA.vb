@@ -82,7 +82,7 @@ Public Class CodiciIVA
         If HasValidationErrors Then Return Nothing
 
         Try
-            If Adapter.UpdateCustom(CodiceIVA, DescrizioneIVA, AliquotaIVA, dr.TS) = 1 Then Return dt
+            If Adapter.UpdateCustom(CodiceIVA, DescrizioneIVA, AliquotaIVA, dr.TS, OriginalCodiceIVA) = 1 Then Return dt
             Return Nothing
         Catch ex As System.Exception
             AddError("Errore generico", ex.Message)

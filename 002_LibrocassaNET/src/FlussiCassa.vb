@@ -100,7 +100,7 @@ Public Class FlussiCassa
         dt.AddFlussiCassaRow(dr)
         Try
             Dim IIDUpdated As Integer
-            IIDUpdated = Me.Adapter.InsertCustom(ID, DataReg, Sottoconto, Operazione, Entrate, Uscite, NumeroDoc, DataDoc, Imponibile, CodiceIVA, Contropartita, Utente, DateTime.Now)
+            IIDUpdated = Me.Adapter.InsertCustom(ID, DataReg, Sottoconto, Operazione, Entrate, Uscite, NumeroDoc, DataDoc, Imponibile, CodiceIVA, Contropartita, Utente, dr.TS)
 
             ' Only exactly one affected row counts as success. Any other count returns Nothing
             ' without adding an error.
@@ -177,7 +177,7 @@ Public Class FlussiCassa
         Try
 
             Dim IIDUpdated As Integer
-            IIDUpdated = Adapter.UpdateCustom(ID, DataReg, Sottoconto, Operazione, Entrate, Uscite, NumeroDoc, DataDoc, Imponibile, CodiceIVA, Contropartita, Utente, nowTS)
+            IIDUpdated = Adapter.UpdateCustom(ID, DataReg, Sottoconto, Operazione, Entrate, Uscite, NumeroDoc, DataDoc, Imponibile, CodiceIVA, Contropartita, Utente, nowTS, OriginalID)
 
             If (IIDUpdated = 1) Then
                 Return dt

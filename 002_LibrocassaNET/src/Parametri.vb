@@ -56,7 +56,7 @@ Partial Public Class Parametri
         Try
             ' Success only when exactly one row was written. Any other count returns Nothing
             ' without adding an error.
-            Select Case Adapter.InsertCustom(Utente, Parametro, Valore, Date.Now)
+            Select Case Adapter.InsertCustom(Utente, Parametro, Valore, dr.TS)
                 Case 1
                     Return dt
                 Case Else
@@ -69,7 +69,7 @@ Partial Public Class Parametri
     End Function
     ''' <summary>
     ''' The row is located by its original key, so Utente and Parametro can be changed by the
-    ''' update.
+    ''' update. TS is the stored TS as the caller read it: a row changed since is not updated.
     ''' </summary>
     Public Function Update(ByVal OriginalUtente As String, ByVal OriginalParametro As String, ByVal Utente As String, ByVal Parametro As String, ByVal Valore As String, ByVal TS As Date) As ParametriDataTable
         RemoveAllErrors()
@@ -83,6 +83,10 @@ Partial Public Class Parametri
         Else
             dr = dt(0)
         End If
+        If Utilities.FormatDataOraAccess(Utilities.CheckDBNull(dr("TS"), Utilities.enumObjectType.DateTimeType)) <> Utilities.FormatDataOraAccess(TS) Then
+            AddError("Errore generico", "Impossibile aggiornare: record modificato da un'altro utente.", "")
+            Return Nothing
+        End If
         dr.Utente = Utente
         dr.Parametro = Parametro
         dr.Valore = Valore
@@ -94,7 +98,7 @@ Partial Public Class Parametri
         End If
 
         Try
-            Select Case Adapter.UpdateCustom(Utente, Parametro, Valore, Date.Now)
+            Select Case Adapter.UpdateCustom(Utente, Parametro, Valore, dr.TS, OriginalUtente, OriginalParametro)
                 Case 1
                     Return dt
                 Case Else
@@ -304,7 +308,7 @@ Partial Public Class Parametri
         If dtParametri.HasErrors Then
             For Each r As DataRow In dtParametri.Rows
                 If r.RowState = DataRowState.Added Then
-                    r.Item("TS") = Nothing
+                    r.Item("TS") = DBNull.Value
                 ElseIf r.RowState = DataRowState.Modified Then
                     ' Gestione dell'errore di riga (RowError)
                     r.Item("TS") = r.Item("TS", DataRowVersion.Original)
@@ -323,6 +327,7 @@ Partial Public Class Parametri
 
         Catch ex As Exception
             myTran.Rollback()
+            Throw
         Finally
             myTran.Dispose()
         End Try

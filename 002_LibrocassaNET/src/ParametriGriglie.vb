@@ -82,7 +82,7 @@ Public Class ParametriGriglie
         ' returned holding the new row.
         dt.AddParametriGriglieRow(dr)
         Try
-            result = Adapter.InsertCustom(Utente, NomeGriglia, NomeColonna, Posizione, EtichettaPersonalizzata, SolaLettura, Visibile, Larghezza, Formula, Now)
+            result = Adapter.InsertCustom(Utente, NomeGriglia, NomeColonna, Posizione, EtichettaPersonalizzata, SolaLettura, Visibile, Larghezza, Formula, dr.TS)
 
             ' Only exactly one inserted row counts as success. Any other count returns Nothing
             ' without recording an error.
@@ -120,10 +120,14 @@ Public Class ParametriGriglie
         RemoveAllErrors()
         Dim dr As dsLibrocassaNET.ParametriGriglieRow
         ' The row is found by the original key values, so the update may change the user, grid or
-        ' column name.
+        ' column name. TS is the stored TS as the caller read it: a row changed since is not updated.
         Dim dt As dsLibrocassaNET.ParametriGriglieDataTable = Adapter.GetDataByNomeColonna(OriginalUtente, OriginalNomeGriglia, OriginalNomeColonna)
         If dt.Count = 0 Then
             AddError("Errore generico", "Impossibile aggiornare: record cancellato da un'altro utente.", "")
+            Return Nothing
+        End If
+        If FormatDataOraAccess(CheckDBNull(dt.Rows(0)("TS"), enumObjectType.DateTimeType)) <> FormatDataOraAccess(TS) Then
+            AddError("Errore generico", "Impossibile aggiornare: record modificato da un'altro utente.", "")
             Return Nothing
         End If
         dr = dt.Item(0)
@@ -142,7 +146,7 @@ Public Class ParametriGriglie
             Return Nothing
         End If
         Try
-            result = Adapter.UpdateCustom(Utente, NomeGriglia, NomeColonna, Posizione, EtichettaPersonalizzata, SolaLettura, Visibile, Larghezza, Formula, Now)
+            result = Adapter.UpdateCustom(Utente, NomeGriglia, NomeColonna, Posizione, EtichettaPersonalizzata, SolaLettura, Visibile, Larghezza, Formula, dr.TS, OriginalUtente, OriginalNomeGriglia, OriginalNomeColonna)
 
             Select Case result
 
@@ -168,7 +172,7 @@ Public Class ParametriGriglie
         Return result
     End Function
 
-    Public Function Delete(ByVal Utente As System.String, ByVal NomeGriglia As System.String, ByVal NomeColonna As System.String, ByVal TS As Byte()) As Boolean
+    Public Function Delete(ByVal Utente As System.String, ByVal NomeGriglia As System.String, ByVal NomeColonna As System.String, ByVal TS As System.DateTime) As Boolean
         Dim result As Integer
         RemoveAllErrors()
         ' In Visual Basic a Nothing string equals "", so null keys are rejected here too.
@@ -185,7 +189,7 @@ Public Class ParametriGriglie
             Return False
         End If
 
-        Dim dt As dsLibrocassaNET.ParametriGriglieDataTable = Adapter.GetDataByNomeGriglia(Utente, NomeGriglia)
+        Dim dt As dsLibrocassaNET.ParametriGriglieDataTable = Adapter.GetDataByNomeColonna(Utente, NomeGriglia, NomeColonna)
         If dt.Rows.Count = 0 Then
             AddError("Errore generico", "Impossibile eliminare il record perchè è stato eliminato precedentemente da un'altro utente.", "")
             Return False
@@ -300,7 +304,7 @@ Public Class ParametriGriglie
         If dtParametriGriglie.HasErrors Then
             For Each r As DataRow In dtParametriGriglie.Rows
                 If r.RowState = DataRowState.Added Then
-                    r.Item("TS") = Nothing
+                    r.Item("TS") = DBNull.Value
                 End If
             Next
         End If

@@ -53,7 +53,7 @@ Public Class Sottoconti
 
         Dim i As Integer
         Try
-            i = Adapter.InsertCustom(Sottoconto, Descrizione, DateTime.Now)
+            i = Adapter.InsertCustom(Sottoconto, Descrizione, dr.TS)
             Select Case i
                 Case 1
                     Return dt
@@ -92,7 +92,7 @@ Public Class Sottoconti
 
         Try
             Dim i As Integer
-            i = Adapter.UpdateCustom(Sottoconto, Descrizione, DateTime.Now)
+            i = Adapter.UpdateCustom(Sottoconto, Descrizione, dr.TS, OriginalSottoconto)
             Select Case i
                 Case 1
                     Return dt

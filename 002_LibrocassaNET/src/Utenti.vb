@@ -2,6 +2,7 @@ Imports Microsoft.VisualBasic
 Imports System.Data
 Imports LibrocassaNET.dsLibrocassaNETTableAdapters
 Imports LibrocassaNET.Utilities
+Imports System.Security.Cryptography
 
 Partial Public Class Utenti
     Inherits BaseBusiness
@@ -51,7 +52,7 @@ Partial Public Class Utenti
             Return Nothing
         End If
         newRow.Utente = Utente
-        newRow.Password = Password
+        newRow.Password = HashPassword(Password)
         newRow.NomeCompleto = NomeCompleto
         newRow.IndTipologia = IndTipologia
         newRow.TS = Now
@@ -61,9 +62,9 @@ Partial Public Class Utenti
         Try
             Dim rowsAffected As Integer
             rowsAffected = Adapter.InsertCustom(Utente,
-                                                 Password,
+                                                 newRow.Password,
                                                  NomeCompleto,
-                                                  IndTipologia, Date.Now)
+                                                  IndTipologia, newRow.TS)
             Select Case rowsAffected
                 Case 1
                     Return dt
@@ -98,6 +99,8 @@ Partial Public Class Utenti
         End If
         Dim updateRow As dsLibrocassaNET.UtentiRow
         updateRow = dt(0)
+        ' A password given back as it is stored is kept; any other is stored hashed.
+        If Password <> CStr(CheckDBNull(updateRow("Password"))) Then Password = HashPassword(Password)
         updateRow.Utente = Utente
         updateRow.Password = Password
         updateRow.NomeCompleto = NomeCompleto
@@ -107,7 +110,7 @@ Partial Public Class Utenti
         If HasValidationErrors Then Return Nothing
         Try
             Dim rowsAffected As Integer
-            rowsAffected = Adapter.UpdateCustom(Utente, Password, NomeCompleto, IndTipologia, Date.Now)
+            rowsAffected = Adapter.UpdateCustom(Utente, Password, NomeCompleto, IndTipologia, updateRow.TS, OriginalUtente)
             Select Case rowsAffected
                 Case 1
                     Return dt
@@ -189,7 +192,35 @@ Partial Public Class Utenti
     End Function
 
     Public Function SetPassword(ByVal Utente As String, ByVal password As String) As Integer
-        Return Adapter.UpdateQuerySetPassword(password, Utente)
+        Return Adapter.UpdateQuerySetPassword(HashPassword(password), Utente)
+    End Function
+
+    ''' <summary>
+    ''' True when the password is the user's: checked against its hash, or, for a password stored
+    ''' before passwords were hashed, against the stored text.
+    ''' </summary>
+    Public Function VerificaPassword(ByVal Utente As String, ByVal password As String) As Boolean
+        Dim stored As String = GetPassword(Utente)
+        If Not stored.StartsWith("#") OrElse stored.Length <> 49 Then Return stored = password
+        Return HashPassword(password, System.Convert.FromBase64String(stored.Substring(1)).Take(16).ToArray()) = stored
+    End Function
+
+    ''' <summary>
+    ''' The password as it is stored: "#" and, in Base64, a random 16-byte salt followed by the
+    ''' PBKDF2 hash of the password with that salt.
+    ''' </summary>
+    Private Shared Function HashPassword(ByVal password As String) As String
+        Dim salt(15) As Byte
+        Using rng As New RNGCryptoServiceProvider
+            rng.GetBytes(salt)
+        End Using
+        Return HashPassword(password, salt)
+    End Function
+
+    Private Shared Function HashPassword(ByVal password As String, ByVal salt() As Byte) As String
+        Using pbkdf2 As New Rfc2898DeriveBytes(password, salt, 10000)
+            Return "#" & System.Convert.ToBase64String(salt.Concat(pbkdf2.GetBytes(20)).ToArray())
+        End Using
     End Function
 
     Public Function GetTipologiaUtente(ByVal Utente As String) As Integer

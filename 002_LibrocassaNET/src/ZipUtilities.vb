@@ -13,10 +13,13 @@ Module ZipUtilities
         ' This is the length of the root prefix stripped from every path. "C:\data" and "C:\data\"
         ' both give 8, so "C:\data\a\b.txt" becomes "a\b.txt".
         Dim folderOffset As Integer = folderName.Length + (If(folderName.EndsWith("\"), 0, 1))
-        CompressFolder(folderName, zipStream, folderOffset)
-        zipStream.IsStreamOwner = True
-        ' Makes the Close also Close the underlying stream
-        zipStream.Close()
+        Try
+            CompressFolder(folderName, zipStream, folderOffset)
+        Finally
+            zipStream.IsStreamOwner = True
+            ' Makes the Close also Close the underlying stream
+            zipStream.Close()
+        End Try
     End Sub
 
     Private Sub CompressFolder(ByVal path As String, ByVal zipStream As ZipOutputStream, ByVal folderOffset As Integer)

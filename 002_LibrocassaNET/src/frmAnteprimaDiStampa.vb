@@ -339,9 +339,9 @@ Public Class frmAnteprimaDiStampa
             ' The whole report is rendered into memory before anything is written. FileMode.Create
             ' replaces an existing file; the save dialog has already asked before overwriting.
             Dim bytes As Byte() = rvAnteprima.LocalReport.Render("Excel", deviceInfo, mimeType, encoding, extension, streamids, warnings)
-            Dim fs As New IO.FileStream(fileName, IO.FileMode.Create)
-            fs.Write(bytes, 0, bytes.Length)
-            fs.Close()
+            Using fs As New IO.FileStream(fileName, IO.FileMode.Create)
+                fs.Write(bytes, 0, bytes.Length)
+            End Using
             Utilities.CursoreDefault()
             Return True
         Catch ex As Exception
@@ -374,9 +374,9 @@ Public Class frmAnteprimaDiStampa
             Utilities.CursoreClessidra()
             ' For the "Image" renderer, the OutputFormat in deviceInfo picks EMF, JPEG or TIFF.
             Dim bytes As Byte() = rvAnteprima.LocalReport.Render("Image", deviceInfo, mimeType, encoding, extension, streamids, warnings)
-            Dim fs As New IO.FileStream(fileName, IO.FileMode.Create)
-            fs.Write(bytes, 0, bytes.Length)
-            fs.Close()
+            Using fs As New IO.FileStream(fileName, IO.FileMode.Create)
+                fs.Write(bytes, 0, bytes.Length)
+            End Using
             Utilities.CursoreDefault()
             Return True
         Catch ex As Exception
@@ -402,9 +402,9 @@ Public Class frmAnteprimaDiStampa
         Try
             Utilities.CursoreClessidra()
             Dim bytes As Byte() = rvAnteprima.LocalReport.Render("Image", deviceInfo, mimeType, encoding, extension, streamids, warnings)
-            Dim fs As New IO.FileStream(fileName, IO.FileMode.Create)
-            fs.Write(bytes, 0, bytes.Length)
-            fs.Close()
+            Using fs As New IO.FileStream(fileName, IO.FileMode.Create)
+                fs.Write(bytes, 0, bytes.Length)
+            End Using
             Utilities.CursoreDefault()
             Return True
         Catch ex As Exception
@@ -430,9 +430,9 @@ Public Class frmAnteprimaDiStampa
         Try
             Utilities.CursoreClessidra()
             Dim bytes As Byte() = rvAnteprima.LocalReport.Render("Image", deviceInfo, mimeType, encoding, extension, streamids, warnings)
-            Dim fs As New IO.FileStream(fileName, IO.FileMode.Create)
-            fs.Write(bytes, 0, bytes.Length)
-            fs.Close()
+            Using fs As New IO.FileStream(fileName, IO.FileMode.Create)
+                fs.Write(bytes, 0, bytes.Length)
+            End Using
             Utilities.CursoreDefault()
             Return True
         Catch ex As Exception
@@ -461,9 +461,9 @@ Public Class frmAnteprimaDiStampa
         Try
             Utilities.CursoreClessidra()
             Dim bytes As Byte() = rvAnteprima.LocalReport.Render("PDF", deviceInfo, mimeType, encoding, extension, streamids, warnings)
-            Dim fs As New IO.FileStream(fileName, IO.FileMode.Create)
-            fs.Write(bytes, 0, bytes.Length)
-            fs.Close()
+            Using fs As New IO.FileStream(fileName, IO.FileMode.Create)
+                fs.Write(bytes, 0, bytes.Length)
+            End Using
             Utilities.CursoreDefault()
             Return True
         Catch ex As Exception
@@ -494,9 +494,9 @@ Public Class frmAnteprimaDiStampa
         Try
             Utilities.CursoreClessidra()
             Dim bytes As Byte() = rvAnteprima.LocalReport.Render("Word", deviceInfo, mimeType, encoding, extension, streamids, warnings)
-            Dim fs As New IO.FileStream(fileName, IO.FileMode.Create)
-            fs.Write(bytes, 0, bytes.Length)
-            fs.Close()
+            Using fs As New IO.FileStream(fileName, IO.FileMode.Create)
+                fs.Write(bytes, 0, bytes.Length)
+            End Using
             Utilities.CursoreDefault()
             Return True
         Catch ex As Exception
@@ -527,9 +527,9 @@ Public Class frmAnteprimaDiStampa
         Try
             Utilities.CursoreClessidra()
             Dim bytes As Byte() = rvAnteprima.LocalReport.Render("Word", deviceInfo, mimeType, encoding, extension, streamids, warnings)
-            Dim fs As New IO.FileStream(fileName, IO.FileMode.Create)
-            fs.Write(bytes, 0, bytes.Length)
-            fs.Close()
+            Using fs As New IO.FileStream(fileName, IO.FileMode.Create)
+                fs.Write(bytes, 0, bytes.Length)
+            End Using
             Utilities.CursoreDefault()
             Return True
         Catch ex As Exception

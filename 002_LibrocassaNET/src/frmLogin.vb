@@ -6,7 +6,7 @@ Public Class frmLogin
     Private utenti As New Utenti
 
     Private Sub OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK.Click
-        If Not utenti.ExistsUtente(txtUtente.Text) OrElse utenti.GetPassword(txtUtente.Text) <> txtPassword.Text Then
+        If Not utenti.ExistsUtente(txtUtente.Text) OrElse Not utenti.VerificaPassword(txtUtente.Text, txtPassword.Text) Then
             Beep()
             MsgBox("Utente o password non validi.", vbOKOnly + vbInformation, Text)
             txtPassword.Focus()

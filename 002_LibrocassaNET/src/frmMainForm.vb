@@ -1007,7 +1007,8 @@ Public Class frmMainForm
             ' Effettua il salvataggio della nuova password dell'utente.
             newPassword = frmChangePsw.txtNewPassword.Text
             If (Me._utenti.SetPassword(_parametriUtente.nomeUtente, newPassword) = 1) Then
-                ' La modifica della password è andata a buon fine.
+                ' La modifica della password è andata a buon fine: è la password dell'utente corrente.
+                _parametriUtente.password = newPassword
                 Beep()
                 MsgBox(String.Format("La modifica della password per l'utente {0} è stata eseguita con successo.", _parametriUtente.nomeUtente), MsgBoxStyle.Information, Me.Text)
             Else
@@ -1069,8 +1070,11 @@ Public Class frmMainForm
                     If (riservaData <= DtaDaAnnoPrecedente) Then
 
                         ' DAL 2010 ===> In DtaDaAnnoPrecedente è sottratto un giorno, quindi se il DB è in anticipo su questo periodo, rientro nel ramo del IF
-                        EntrateAnnoPrec = EntrateAnnoPrec + Utilities.CheckDBNull(currentRow.Item("Entrate"), Utilities.enumObjectType.DecimalType)
-                        UsciteAnnoPrec = UsciteAnnoPrec + Utilities.CheckDBNull(currentRow.Item("Uscite"), Utilities.enumObjectType.DecimalType)
+                        ' Una riga già salvata è compresa nei totali precedenti letti dal DB.
+                        If currentRow.RowState <> DataRowState.Unchanged Then
+                            EntrateAnnoPrec = EntrateAnnoPrec + Utilities.CheckDBNull(currentRow.Item("Entrate"), Utilities.enumObjectType.DecimalType)
+                            UsciteAnnoPrec = UsciteAnnoPrec + Utilities.CheckDBNull(currentRow.Item("Uscite"), Utilities.enumObjectType.DecimalType)
+                        End If
                     Else
 
                         ' DAL 2008 ==> Il DB è in ritardo, rientro qui. (DtaDaMeseCorrente - DtaAMeseCorrente)
@@ -1144,8 +1148,8 @@ Public Class frmMainForm
 
     Private Sub tscAnno_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tscAnno.SelectedIndexChanged
 
-        ' Verifica se la fase di caricamento è terminata.
-        If (Not _faseCaricamentoIniziale) Then
+        ' Verifica se la fase di caricamento è terminata, e salva le modifiche che il ricaricamento perderebbe.
+        If (Not _faseCaricamentoIniziale) AndAlso Me.SalvaDati() Then
 
             ' Ricarica i dati.
             EseguiComando("AGGIORNA")
@@ -1156,8 +1160,8 @@ Public Class frmMainForm
 
     Private Sub tscMese_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tscMese.SelectedIndexChanged
 
-        ' Verifica se la fase di caricamento è terminata.
-        If (Not _faseCaricamentoIniziale) Then
+        ' Verifica se la fase di caricamento è terminata, e salva le modifiche che il ricaricamento perderebbe.
+        If (Not _faseCaricamentoIniziale) AndAlso Me.SalvaDati() Then
 
             ' Ricarica i dati.
             EseguiComando("AGGIORNA")
@@ -1168,8 +1172,8 @@ Public Class frmMainForm
 
     Private Sub tscSottoconto_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tscSottoconto.SelectedIndexChanged
 
-        ' Verifica se la fase di caricamento è terminata.
-        If (Not _faseCaricamentoIniziale) Then
+        ' Verifica se la fase di caricamento è terminata, e salva le modifiche che il ricaricamento perderebbe.
+        If (Not _faseCaricamentoIniziale) AndAlso Me.SalvaDati() Then
 
             ' Ricarica i dati.
             EseguiComando("AGGIORNA")

@@ -57,11 +57,12 @@ Public Class PathHelper
 
     Public Shared Function WebFileExists(ByVal url As String) As Boolean
         Try
-            Dim client As New WebClient()
-            ' Any failure shows a message box before False is returned, so the caller waits until
-            ' the user dismisses it.
-            Dim stream As Stream = client.OpenRead(url)
-            stream.Close()
+            Using client As New WebClient()
+                ' Any failure shows a message box before False is returned, so the caller waits
+                ' until the user dismisses it.
+                Dim stream As Stream = client.OpenRead(url)
+                stream.Close()
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Information, "Metodo WebFileExists")
             Return False

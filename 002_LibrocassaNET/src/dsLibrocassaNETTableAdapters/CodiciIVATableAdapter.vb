@@ -160,6 +160,7 @@ Namespace dsLibrocassaNETTableAdapters
                 CursoreDefault()
                 MsgBox(e.Message, MsgBoxStyle.Information, "Metodo " &
                     System.Reflection.MethodBase.GetCurrentMethod().ToString())
+                Throw
             Finally
                 If (previousConnectionState = ConnectionState.Closed) Then
                     Me.Connection.Close()
@@ -173,7 +174,8 @@ Namespace dsLibrocassaNETTableAdapters
         Public Function UpdateCustom(ByVal CodiceIVA As String, _
                                      ByVal DescrizioneIVA As String, _
                                      ByVal AliquotaIVA As Decimal, _
-                                     ByVal TS As System.Nullable(Of Date) _
+                                     ByVal TS As System.Nullable(Of Date), _
+                                     ByVal Original_CodiceIVA As String _
                                      ) As Integer
 
             Dim previousConnectionState As ConnectionState = Me.Connection.State
@@ -197,13 +199,12 @@ Namespace dsLibrocassaNETTableAdapters
             cmdUpdate.Parameters.AddWithValue("?", CodiceIVA)
             cmdUpdate.Parameters.AddWithValue("?", DescrizioneIVA)
             cmdUpdate.Parameters.AddWithValue("?", AliquotaIVA)
-            ' The same code fills both the SET and the WHERE, so this updates the row in place and
-            ' cannot rename a code.
-            cmdUpdate.Parameters.AddWithValue("?", CodiceIVA)
+            ' The WHERE takes the original code, so the SET can rename it.
+            cmdUpdate.Parameters.AddWithValue("?", Original_CodiceIVA)
 
             nRows = 0
-            ' Errors are shown to the user and swallowed, so the caller gets 0 instead of an
-            ' exception. Inside a shared transaction, check the returned count before committing.
+            ' Errors are shown to the user and rethrown, so the caller can tell a failure from 0
+            ' rows updated.
             Try
                 nRows = cmdUpdate.ExecuteNonQuery()
             Catch e As Exception
@@ -211,6 +212,7 @@ Namespace dsLibrocassaNETTableAdapters
                 CursoreDefault()
                 MsgBox(e.Message, MsgBoxStyle.Information, "Metodo " &
                     System.Reflection.MethodBase.GetCurrentMethod().ToString())
+                Throw
             Finally
                 If (previousConnectionState = ConnectionState.Closed) Then
                     Me.Connection.Close()

@@ -343,36 +343,39 @@ Namespace dsLibrocassaNETTableAdapters
                         <> Global.System.Data.ConnectionState.Open) Then
                 Me.Connection.Open
             End If
-            If (daData.HasValue = false) Then
-                daData = DateTime.MinValue
-            End If
-            If (aData.HasValue = false) Then
-                aData = DateTime.MaxValue
-            End If
-            Dim sqlSottoConto As String = ""
-            If Utilities.IsStringEmptyOrNothing(sottoconto) = False Then
-                sqlSottoConto = " AND sottoconto = ? "
-            End If
-            Dim sql As String = "SELECT Sum(IIf(IsNull([Entrate]),0,[Entrate])) AS SommaEntrate, Sum(IIf(IsN"& _ 
-                "ull([Uscite]),0,[Uscite])) AS SommaUscite"&Global.Microsoft.VisualBasic.ChrW(13)&Global.Microsoft.VisualBasic.ChrW(10)&"FROM FlussiCassa WHER"& _ 
-                "E FlussiCassa.DataReg between "&Global.Microsoft.VisualBasic.ChrW(13)&Global.Microsoft.VisualBasic.ChrW(10)& (Utilities.FormatDataAccess(daData)& (" AND "& (Utilities.FormatDataAccess(aData) & (sqlSottoConto & ";"))))
-            Dim cmd As Global.System.Data.OleDb.OleDbCommand = New Global.System.Data.OleDb.OleDbCommand(sql, Me.Connection, Me.Transaction)
-            If Utilities.IsStringEmptyOrNothing(sottoconto) = False Then
-                cmd.Parameters.AddWithValue("?", sottoconto)
-            End If
-            Me.Adapter.SelectCommand = cmd
-            Dim dtb As Global.System.Data.DataTable = New Global.System.Data.DataTable()
-            Me.Adapter.Fill(dtb)
-            If (dtb.Rows.Count > 0) Then
-                sommaEntrate = CType(Utilities.CheckDBNull(dtb.Rows(0).Item("SommaEntrate"), Utilities.enumObjectType.DecimalType),Decimal)
-                sommaUscite = CType(Utilities.CheckDBNull(dtb.Rows(0).Item("SommaUscite"), Utilities.enumObjectType.DecimalType),Decimal)
-            Else
-                sommaEntrate = 0
-                sommaUscite = 0
-            End If
-            If (previousConnectionState = Global.System.Data.ConnectionState.Closed) Then
-                Me.Connection.Close
-            End If
+            Try
+                If (daData.HasValue = false) Then
+                    daData = DateTime.MinValue
+                End If
+                If (aData.HasValue = false) Then
+                    aData = DateTime.MaxValue
+                End If
+                Dim sqlSottoConto As String = ""
+                If Utilities.IsStringEmptyOrNothing(sottoconto) = False Then
+                    sqlSottoConto = " AND sottoconto = ? "
+                End If
+                Dim sql As String = "SELECT Sum(IIf(IsNull([Entrate]),0,[Entrate])) AS SommaEntrate, Sum(IIf(IsN"& _ 
+                    "ull([Uscite]),0,[Uscite])) AS SommaUscite"&Global.Microsoft.VisualBasic.ChrW(13)&Global.Microsoft.VisualBasic.ChrW(10)&"FROM FlussiCassa WHER"& _ 
+                    "E FlussiCassa.DataReg between "&Global.Microsoft.VisualBasic.ChrW(13)&Global.Microsoft.VisualBasic.ChrW(10)& (Utilities.FormatDataAccess(daData)& (" AND "& (Utilities.FormatDataAccess(aData) & (sqlSottoConto & ";"))))
+                Dim cmd As Global.System.Data.OleDb.OleDbCommand = New Global.System.Data.OleDb.OleDbCommand(sql, Me.Connection, Me.Transaction)
+                If Utilities.IsStringEmptyOrNothing(sottoconto) = False Then
+                    cmd.Parameters.AddWithValue("?", sottoconto)
+                End If
+                Me.Adapter.SelectCommand = cmd
+                Dim dtb As Global.System.Data.DataTable = New Global.System.Data.DataTable()
+                Me.Adapter.Fill(dtb)
+                If (dtb.Rows.Count > 0) Then
+                    sommaEntrate = CType(Utilities.CheckDBNull(dtb.Rows(0).Item("SommaEntrate"), Utilities.enumObjectType.DecimalType),Decimal)
+                    sommaUscite = CType(Utilities.CheckDBNull(dtb.Rows(0).Item("SommaUscite"), Utilities.enumObjectType.DecimalType),Decimal)
+                Else
+                    sommaEntrate = 0
+                    sommaUscite = 0
+                End If
+            Finally
+                If (previousConnectionState = Global.System.Data.ConnectionState.Closed) Then
+                    Me.Connection.Close
+                End If
+            End Try
         End Sub
         
         Public Function InsertCustom(ByVal ID As Integer, ByVal DataReg As Global.System.Nullable(Of Date), ByVal Sottoconto As String, ByVal Operazione As String, ByVal Entrate As Decimal, ByVal Uscite As Decimal, ByVal NumeroDoc As String, ByVal DataDoc As Global.System.Nullable(Of Date), ByVal Imponibile As Decimal, ByVal CodiceIVA As String, ByVal Contropartita As String, ByVal Utente As String, ByVal TS As Global.System.Nullable(Of Date)) As Integer
@@ -400,6 +403,7 @@ Namespace dsLibrocassaNETTableAdapters
                 Beep()
                 Utilities.CursoreDefault()
                 MsgBox(ex.Message, MsgBoxStyle.Information, "Metodo " & System.Reflection.MethodBase.GetCurrentMethod.ToString)
+                Throw
             Finally
                 If (previousConnectionState = Global.System.Data.ConnectionState.Closed) Then
                     Me.Connection.Close
@@ -408,7 +412,7 @@ Namespace dsLibrocassaNETTableAdapters
             Return result
         End Function
         
-        Public Function UpdateCustom(ByVal ID As Integer, ByVal DataReg As Global.System.Nullable(Of Date), ByVal Sottoconto As String, ByVal Operazione As String, ByVal Entrate As Decimal, ByVal Uscite As Decimal, ByVal NumeroDoc As String, ByVal DataDoc As Global.System.Nullable(Of Date), ByVal Imponibile As Decimal, ByVal CodiceIVA As String, ByVal Contropartita As String, ByVal Utente As String, ByVal TS As Global.System.Nullable(Of Date)) As Integer
+        Public Function UpdateCustom(ByVal ID As Integer, ByVal DataReg As Global.System.Nullable(Of Date), ByVal Sottoconto As String, ByVal Operazione As String, ByVal Entrate As Decimal, ByVal Uscite As Decimal, ByVal NumeroDoc As String, ByVal DataDoc As Global.System.Nullable(Of Date), ByVal Imponibile As Decimal, ByVal CodiceIVA As String, ByVal Contropartita As String, ByVal Utente As String, ByVal TS As Global.System.Nullable(Of Date), ByVal Original_ID As Integer) As Integer
             Dim previousConnectionState As Global.System.Data.ConnectionState = Me.Connection.State
             If ((Me.Connection.State And Global.System.Data.ConnectionState.Open)  _
                         <> Global.System.Data.ConnectionState.Open) Then
@@ -424,7 +428,7 @@ Namespace dsLibrocassaNETTableAdapters
             cmd.Parameters.AddWithValue("?", CodiceIVA)
             cmd.Parameters.AddWithValue("?", Contropartita)
             cmd.Parameters.AddWithValue("?", Utente)
-            cmd.Parameters.AddWithValue("?", ID)
+            cmd.Parameters.AddWithValue("?", Original_ID)
             Dim result As Integer = 0
             Try 
                 result = cmd.ExecuteNonQuery
@@ -432,6 +436,7 @@ Namespace dsLibrocassaNETTableAdapters
                 Beep()
                 Utilities.CursoreDefault()
                 MsgBox(ex.Message, MsgBoxStyle.Information, "Metodo " & System.Reflection.MethodBase.GetCurrentMethod.ToString)
+                Throw
             Finally
                 If (previousConnectionState = Global.System.Data.ConnectionState.Closed) Then
                     Me.Connection.Close

@@ -31,9 +31,9 @@ Namespace dsLibrocassaNETTableAdapters
                                    Utente, NomeGriglia, NomeColonna, Posizione, EtichettaPersonalizzata, SolaLettura, Visibile, Larghezza, Formula, TS)
         End Function
 
-        Public Function UpdateCustom(ByVal Utente As String, ByVal NomeGriglia As String, ByVal NomeColonna As String, ByVal Posizione As Integer, ByVal EtichettaPersonalizzata As String, ByVal SolaLettura As Boolean, ByVal Visibile As Boolean, ByVal Larghezza As Integer, ByVal Formula As String, ByVal TS As Date?) As Integer
-            Return ExecuteNonQuery("UPDATE ParametriGriglie SET Posizione = ?, EtichettaPersonalizzata = ?, SolaLettura = ?, Visibile = ?, Larghezza = ?, Formula = ?, TS = ? " & WHERE_COLONNA,
-                                   Posizione, EtichettaPersonalizzata, SolaLettura, Visibile, Larghezza, Formula, TS, Utente, NomeGriglia, NomeColonna)
+        Public Function UpdateCustom(ByVal Utente As String, ByVal NomeGriglia As String, ByVal NomeColonna As String, ByVal Posizione As Integer, ByVal EtichettaPersonalizzata As String, ByVal SolaLettura As Boolean, ByVal Visibile As Boolean, ByVal Larghezza As Integer, ByVal Formula As String, ByVal TS As Date?, ByVal Original_Utente As String, ByVal Original_NomeGriglia As String, ByVal Original_NomeColonna As String) As Integer
+            Return ExecuteNonQuery("UPDATE ParametriGriglie SET Utente = ?, NomeGriglia = ?, NomeColonna = ?, Posizione = ?, EtichettaPersonalizzata = ?, SolaLettura = ?, Visibile = ?, Larghezza = ?, Formula = ?, TS = ? " & WHERE_COLONNA,
+                                   Utente, NomeGriglia, NomeColonna, Posizione, EtichettaPersonalizzata, SolaLettura, Visibile, Larghezza, Formula, TS, Original_Utente, Original_NomeGriglia, Original_NomeColonna)
         End Function
 
         Public Function DeleteQueryByNomeGriglia(ByVal Utente As String, ByVal NomeGriglia As String) As Integer

@@ -92,14 +92,15 @@ Namespace dsLibrocassaNETTableAdapters
             cmd.Parameters.AddWithValue("?", Valore)
 
             Dim intRowsAffected As Integer = 0
-            ' Errors are shown in a message box and not rethrown, so the caller sees 0 rows
-            ' affected instead of an exception.
+            ' Errors are shown in a message box and rethrown, so the caller can tell a failure
+            ' from 0 rows affected.
             Try
                 intRowsAffected = cmd.ExecuteNonQuery
             Catch exc As Exception
                 Beep()
                 Utilities.CursoreDefault()
                 MsgBox(exc.Message, MsgBoxStyle.Information, "Metodo " & System.Reflection.MethodInfo.GetCurrentMethod.ToString)
+                Throw
             Finally
                 'chiudo la connessione solo se all'inizio era chiusa
                 If state = ConnectionState.Closed Then Me.Connection.Close()
@@ -108,7 +109,7 @@ Namespace dsLibrocassaNETTableAdapters
             Return intRowsAffected
         End Function
 
-        Public Function UpdateCustom(ByVal Utente As String, ByVal Parametro As String, ByVal Valore As String, ByVal TS As Nullable(Of Date)) As Integer
+        Public Function UpdateCustom(ByVal Utente As String, ByVal Parametro As String, ByVal Valore As String, ByVal TS As Nullable(Of Date), ByVal Original_Utente As String, ByVal Original_Parametro As String) As Integer
             Dim state As ConnectionState
             Dim sSQL As String
             Dim cmd As OleDb.OleDbCommand
@@ -119,17 +120,16 @@ Namespace dsLibrocassaNETTableAdapters
                 Me.Connection.Open()
             End If
 
-            ' The WHERE clause uses the same Utente and Parametro values as SET, so the key
-            ' columns are rewritten to themselves. The five parameters follow the order of the
-            ' placeholders.
+            ' SET takes the new Utente and Parametro, WHERE the original ones, so the key can
+            ' change. The five parameters follow the order of the placeholders.
             sSQL = "UPDATE Parametri SET Utente = ?, Parametro = ?, Valore = ?, TS = " & Utilities.FormatDataOraAccess(TS) & " WHERE Utente = ? AND Parametro = ?"
             cmd = New OleDb.OleDbCommand(sSQL, Me.Connection, Me.Transaction)
             Me.Adapter.SelectCommand = cmd
             cmd.Parameters.AddWithValue("?", Utente)
             cmd.Parameters.AddWithValue("?", Parametro)
             cmd.Parameters.AddWithValue("?", Valore)
-            cmd.Parameters.AddWithValue("?", Utente)
-            cmd.Parameters.AddWithValue("?", Parametro)
+            cmd.Parameters.AddWithValue("?", Original_Utente)
+            cmd.Parameters.AddWithValue("?", Original_Parametro)
 
             Dim intRowsAffected As Integer = 0
             Try
@@ -138,6 +138,7 @@ Namespace dsLibrocassaNETTableAdapters
                 Beep()
                 Utilities.CursoreDefault()
                 MsgBox(exc.Message, MsgBoxStyle.Information, "Metodo " & System.Reflection.MethodInfo.GetCurrentMethod.ToString)
+                Throw
             Finally
                 'chiudo la connessione solo se all'inizio era chiusa
                 If state = ConnectionState.Closed Then Me.Connection.Close()
@@ -167,61 +168,61 @@ Namespace dsLibrocassaNETTableAdapters
             End If
 
             Dim resValore As Integer = 0
-
-            'verifico se esiste la riga per utente+parametro
-            sSQL = "SELECT Valore FROM Parametri WHERE Utente = ? AND Parametro = ?"
-            dt = New DataTable
-            cmd = New OleDb.OleDbCommand(sSQL, Me.Connection, Me.Transaction)
-            Me.Adapter.SelectCommand = cmd
-            Me.Adapter.SelectCommand.Parameters.AddWithValue("?", utente)
-            Me.Adapter.SelectCommand.Parameters.AddWithValue("?", parametro)
-            Me.Adapter.Fill(dt)
-
-            If dt.Rows.Count > 0 Then
-                Dim resUpdate As Integer
-
-                'aggiorno la riga
-                Dim valoreCorrente As Integer = 0
-                ' Valore is held as text, so a null or non-numeric value counts as 0 and the
-                ' counter restarts from 1 or from maxValoreDaTabella + 1.
-                Dim objvaloreCorrente As Object = Utilities.CheckDBNull(dt.Rows(0)("Valore"), Utilities.enumObjectType.StringType)
-                If objvaloreCorrente IsNot Nothing AndAlso IsNumeric(objvaloreCorrente) Then
-                    valoreCorrente = CInt(objvaloreCorrente)
-                End If
-                If maxValoreDaTabella > 0 Then
-                    resValore = Math.Max(valoreCorrente + 1, maxValoreDaTabella + 1)
-                Else
-                    resValore = valoreCorrente + 1
-                End If
-                sSQL = "UPDATE Parametri SET Valore = ? WHERE Utente = ? AND Parametro = ?"
+            Try
+                'verifico se esiste la riga per utente+parametro
+                sSQL = "SELECT Valore FROM Parametri WHERE Utente = ? AND Parametro = ?"
+                dt = New DataTable
                 cmd = New OleDb.OleDbCommand(sSQL, Me.Connection, Me.Transaction)
-                ' The number is written back as text, the same form it is read in above.
-                cmd.Parameters.AddWithValue("?", resValore.ToString())
-                cmd.Parameters.AddWithValue("?", utente)
-                cmd.Parameters.AddWithValue("?", parametro)
-                resUpdate = cmd.ExecuteNonQuery
-            Else
+                Me.Adapter.SelectCommand = cmd
+                Me.Adapter.SelectCommand.Parameters.AddWithValue("?", utente)
+                Me.Adapter.SelectCommand.Parameters.AddWithValue("?", parametro)
+                Me.Adapter.Fill(dt)
 
-                'inserisco la riga
-                If maxValoreDaTabella > 0 Then
-                    ' With no row yet, the counter starts at 1, or after the given maximum (10
-                    ' gives 11).
-                    resValore = Math.Max(1, maxValoreDaTabella + 1)
+                If dt.Rows.Count > 0 Then
+                    Dim resUpdate As Integer
+
+                    'aggiorno la riga
+                    Dim valoreCorrente As Integer = 0
+                    ' Valore is held as text, so a null or non-numeric value counts as 0 and the
+                    ' counter restarts from 1 or from maxValoreDaTabella + 1.
+                    Dim objvaloreCorrente As Object = Utilities.CheckDBNull(dt.Rows(0)("Valore"), Utilities.enumObjectType.StringType)
+                    If objvaloreCorrente IsNot Nothing AndAlso IsNumeric(objvaloreCorrente) Then
+                        valoreCorrente = CInt(objvaloreCorrente)
+                    End If
+                    If maxValoreDaTabella > 0 Then
+                        resValore = Math.Max(valoreCorrente + 1, maxValoreDaTabella + 1)
+                    Else
+                        resValore = valoreCorrente + 1
+                    End If
+                    sSQL = "UPDATE Parametri SET Valore = ? WHERE Utente = ? AND Parametro = ?"
+                    cmd = New OleDb.OleDbCommand(sSQL, Me.Connection, Me.Transaction)
+                    ' The number is written back as text, the same form it is read in above.
+                    cmd.Parameters.AddWithValue("?", resValore.ToString())
+                    cmd.Parameters.AddWithValue("?", utente)
+                    cmd.Parameters.AddWithValue("?", parametro)
+                    resUpdate = cmd.ExecuteNonQuery
                 Else
-                    resValore = 1
+
+                    'inserisco la riga
+                    If maxValoreDaTabella > 0 Then
+                        ' With no row yet, the counter starts at 1, or after the given maximum (10
+                        ' gives 11).
+                        resValore = Math.Max(1, maxValoreDaTabella + 1)
+                    Else
+                        resValore = 1
+                    End If
+                    sSQL = "INSERT INTO Parametri (Utente, Parametro, Valore) VALUES (?, ? , ?)"
+                    Dim cmdInsertParam As OleDb.OleDbCommand = New OleDb.OleDbCommand(sSQL, Me.Connection, Me.Transaction)
+                    cmdInsertParam.Parameters.AddWithValue("?", utente)
+                    cmdInsertParam.Parameters.AddWithValue("?", parametro)
+                    cmdInsertParam.Parameters.AddWithValue("?", resValore.ToString())
+                    Dim resInsert As Integer = cmdInsertParam.ExecuteNonQuery
+
                 End If
-                sSQL = "INSERT INTO Parametri (Utente, Parametro, Valore) VALUES (?, ? , ?)"
-                Dim cmdInsertParam As OleDb.OleDbCommand = New OleDb.OleDbCommand(sSQL, Me.Connection, Me.Transaction)
-                cmdInsertParam.Parameters.AddWithValue("?", utente)
-                cmdInsertParam.Parameters.AddWithValue("?", parametro)
-                cmdInsertParam.Parameters.AddWithValue("?", resValore.ToString())
-                Dim resInsert As Integer = cmdInsertParam.ExecuteNonQuery
-
-            End If
-
-
-            'chiudo la connessione solo se all'inizio era chiusa
-            If state = ConnectionState.Closed Then Me.Connection.Close()
+            Finally
+                'chiudo la connessione solo se all'inizio era chiusa
+                If state = ConnectionState.Closed Then Me.Connection.Close()
+            End Try
 
             Return resValore
         End Function

@@ -55,8 +55,8 @@ Namespace dsLibrocassaNETTableAdapters
             Return ExecuteNonQuery("INSERT INTO Sottoconti (Sottoconto, Descrizione, TS) VALUES (?, ?, ?)", Sottoconto, Descrizione, TS)
         End Function
 
-        Public Function UpdateCustom(ByVal Sottoconto As String, ByVal Descrizione As String, ByVal TS As Date?) As Integer
-            Return ExecuteNonQuery("UPDATE Sottoconti SET Descrizione = ?, TS = ? WHERE Sottoconto = ?", Descrizione, TS, Sottoconto)
+        Public Function UpdateCustom(ByVal Sottoconto As String, ByVal Descrizione As String, ByVal TS As Date?, ByVal Original_Sottoconto As String) As Integer
+            Return ExecuteNonQuery("UPDATE Sottoconti SET Sottoconto = ?, Descrizione = ?, TS = ? WHERE Sottoconto = ?", Sottoconto, Descrizione, TS, Original_Sottoconto)
         End Function
 
         Public Function DeleteQueryBySottoconto(ByVal Sottoconto As String) As Integer

@@ -549,6 +549,7 @@ Namespace dsLibrocassaNETTableAdapters
                 Beep()
                 Utilities.CursoreDefault()
                 MsgBox(ex.Message, vbInformation, "Metodo " & Reflection.MethodBase.GetCurrentMethod.ToString)
+                Throw
             Finally
                 'Close connection
                 If previousConnectionState = Global.System.Data.ConnectionState.Closed Then
@@ -561,7 +562,7 @@ Namespace dsLibrocassaNETTableAdapters
         '''<summary>
         '''Update a row
         '''</summary>
-        Public Function UpdateCustom(ByVal Utente As String, ByVal Password As String, ByVal NomeCompleto As String, ByVal IndTipologia As Integer, ByVal TS As Nullable(Of Date)) As Integer
+        Public Function UpdateCustom(ByVal Utente As String, ByVal Password As String, ByVal NomeCompleto As String, ByVal IndTipologia As Integer, ByVal TS As Nullable(Of Date), ByVal Original_Utente As String) As Integer
             'Set current connection
             Dim previousConnectionState As Global.System.Data.ConnectionState = Me.Connection.State
             If ((Me.Connection.State And Global.System.Data.ConnectionState.Open) _
@@ -582,7 +583,7 @@ Namespace dsLibrocassaNETTableAdapters
             oleCommand.Parameters.AddWithValue("?", Password)
             oleCommand.Parameters.AddWithValue("?", NomeCompleto)
             oleCommand.Parameters.AddWithValue("?", IndTipologia)
-            oleCommand.Parameters.AddWithValue("?", Utente)
+            oleCommand.Parameters.AddWithValue("?", Original_Utente)
             ' Execute the command.
             rowAffected = 0
             Try
@@ -591,6 +592,7 @@ Namespace dsLibrocassaNETTableAdapters
                 Beep()
                 Utilities.CursoreDefault()
                 MsgBox(ex.Message, vbInformation, "Metodo " & Reflection.MethodBase.GetCurrentMethod.ToString)
+                Throw
             Finally
                 'Close connection
                 If previousConnectionState = Global.System.Data.ConnectionState.Closed Then
