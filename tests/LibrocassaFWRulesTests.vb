@@ -21,6 +21,17 @@ Public Class LibrocassaFWRulesTests
             OnValidating(e)
             Return Not e.Cancel
         End Function
+        Public Sub Lascia()
+            OnValidated(EventArgs.Empty)
+        End Sub
+        ' A key as the keyboard gives it, so that the text box's own editing follows.
+        Public Sub Premi(ByVal key As Keys)
+            WndProc(Message.Create(Handle, &H100, New IntPtr(key), IntPtr.Zero))
+        End Sub
+    End Class
+
+    Private Class CellaNumerica
+        Inherits DataGridViewTextBoxNumericCell
     End Class
 
     Private Class TestDate
@@ -44,6 +55,20 @@ Public Class LibrocassaFWRulesTests
         Assert.Equal("12,34", box.Text)
         box.Type(Keys.OemMinus)
         Assert.Equal(-12.34D, CDec(box.NumericValue))
+
+        ' A keypad digit replaces the whole text selected.
+        box.SelectAll()
+        box.Type(Keys.NumPad5)
+        Assert.Equal(5D, CDec(box.NumericValue))
+        ' Delete just before the separator deletes the first decimal, not the separator.
+        box.Text = "12,34"
+        box.SelectionStart = 2
+        box.Premi(Keys.Delete)
+        Assert.Equal("12,40", box.Text)
+        ' Left with the separator first, the text is completed and formatted.
+        box.Text = ",5"
+        box.Lascia()
+        Assert.Equal("0,50", box.Text)
     End Sub
 
     <Fact>
@@ -104,6 +129,16 @@ Public Class LibrocassaFWRulesTests
         Assert.Equal("1235", 1234.5D.ToString(style.Format, it))
         Assert.Equal("0", 0D.ToString(style.Format, it))
         Assert.Equal("€1234,50", 1234.5D.ToString(DataGridViewStyles.GetMoneyFieldStyle(DataGridViewContentAlignment.MiddleRight).Format, it))
+        Assert.Equal("€0,50", 0.5D.ToString(DataGridViewStyles.GetMoneyFieldStyle(DataGridViewContentAlignment.MiddleRight).Format, it))
+        Assert.Equal("€0", 0D.ToString(DataGridViewStyles.GetMoneyFieldStyle(DataGridViewContentAlignment.MiddleRight, 0).Format, it))
+    End Sub
+
+    <Fact>
+    Public Sub NumericColumn_TakesNumericCellsOnly()
+        Dim column As New DataGridViewTextBoxNumericColumn
+        Assert.Throws(Of InvalidCastException)(Sub() column.CellTemplate = New DataGridViewTextBoxCell)
+        column.CellTemplate = New CellaNumerica
+        Assert.IsType(Of CellaNumerica)(column.CellTemplate)
     End Sub
 
     <Fact>

@@ -1,5 +1,6 @@
 Imports System.Globalization
 Imports System.IO
+Imports System.Reflection
 Imports System.Threading
 Imports LibrocassaFW
 
@@ -95,6 +96,10 @@ Public Class LibrocassaFWTests
         Assert.Equal("", _grid.EditingControl.Text)
         ' A letter does not start an edit.
         Assert.False(cell.KeyEntersEditMode(New KeyEventArgs(Keys.A)))
+        Assert.True(_grid.EndEdit())
+        ' With the whole row selected, Delete is the grid's, to delete the row.
+        _grid.Rows(0).Selected = True
+        Assert.False(cell.KeyEntersEditMode(New KeyEventArgs(Keys.Delete)))
     End Sub
 
     <Fact>
@@ -123,8 +128,15 @@ Public Class LibrocassaFWTests
         AddHandler _grid.CellClick, Sub(sender, e) clicks += 1
         _grid.PressKey(Keys.Space)
         Assert.Equal(1, clicks)
+        ' The cell's own keys: F4 clicks; Space is left to the button, which clicks on key up.
         Dim cell As DataGridViewImageButtonCell = CType(_grid(0, 0), DataGridViewImageButtonCell)
+        Dim tastoCella = Sub(key As Keys) GetType(DataGridViewCell).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {GetType(KeyEventArgs), GetType(Integer)}, Nothing).Invoke(cell, New Object() {New KeyEventArgs(key), 0})
+        tastoCella(Keys.F4)
+        tastoCella(Keys.Space)
+        Assert.Equal(2, clicks)
         cell.Enabled = False
+        tastoCella(Keys.F4)
+        Assert.Equal(2, clicks)
         _grid.ClickCell(0, 0)
         Assert.Equal(VisualStyles.PushButtonState.Disabled, cell.ButtonState)
     End Sub
@@ -195,6 +207,11 @@ Public Class LibrocassaFWTests
         toolbar.EseguiComando("&Primo")
         Assert.Equal(0, _grid.CurrentCell.RowIndex)
         Assert.Equal({"Successivo", "Ultimo", "Primo"}, pressed)
+        ' From the new row to a row in the middle, Precedente goes to the row before it.
+        toolbar.EseguiComando("&Nuovo")
+        _grid.CurrentCell = _grid(0, 1)
+        toolbar.EseguiComando("Preceden&te")
+        Assert.Equal(0, _grid.CurrentCell.RowIndex)
     End Sub
 
     <Fact>
@@ -202,7 +219,7 @@ Public Class LibrocassaFWTests
         _table.Columns.Add("Codice")
         _table.Columns.Add("Importo", GetType(Decimal))
         _table.Rows.Add("A;1", 12.5D)
-        _table.Rows.Add("B", DBNull.Value)
+        _table.Rows.Add("B ""due""", DBNull.Value)
         _grid.DataSource = _table
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "librocassa-export.csv")
         If File.Exists(path) Then File.Delete(path)
@@ -211,7 +228,7 @@ Public Class LibrocassaFWTests
             _grid.ExportDataGridViewToCSV()
             Assert.Contains(driver.Messages, Function(m) m.Contains("eseguito correttamente"))
         End Using
-        Assert.Equal({"Codice;Importo", "A;1;12,5;", "B;;"}, File.ReadAllLines(path))
+        Assert.Equal({"Codice;Importo", """A;1"";12,5;", """B """"due"""""";;"}, File.ReadAllLines(path))
     End Sub
 
     <Fact>

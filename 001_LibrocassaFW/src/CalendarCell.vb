@@ -368,9 +368,9 @@ Public Class DataGridViewDateCell
     End Property
 
     Public Overrides Function KeyEntersEditMode(ByVal e As KeyEventArgs) As Boolean
-        ' With any whole row selected, every key enters edit mode and the remembered key keeps its
-        ' previous value.
-        If DataGridView.SelectedRows.Count > 0 Then Return True
+        ' With any whole row selected no key enters edit mode, so Delete deletes the row, as in
+        ' DataGridViewDateTimeCell.
+        If DataGridView.SelectedRows.Count > 0 Then Return False
         Select Case e.KeyCode
             Case Keys.Delete
                 _keyPressedToStartEdit = e.KeyCode

@@ -687,6 +687,11 @@ Public Class DataGridViewCustom
                                 valore = ""
                             Else
                                 valore = dt.Rows(r)(ColIndex).ToString
+                                ' A value holding the separator, a quote or a line break is quoted,
+                                ' its quotes doubled, so that it stays one field.
+                                If valore.Contains(FieldSeparatorAsString) OrElse valore.IndexOfAny(New Char() {""""c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+                                    valore = """" & valore.Replace("""", """""") & """"
+                                End If
                             End If
 
                             ' Every data field, including the last, is followed by the separator,

@@ -105,15 +105,24 @@ Public MustInherit Class DataGridViewImageButtonCell
         Else
             'En fonction de la touche pressee, on genere ou non un clique
             Select Case e.KeyCode
-                ' Without Alt, Shift or Control, Space and F4 act as a click on this cell's row
-                ' and column.
-                Case Keys.Space, Keys.F4
-                    Me.RaiseCellClick(New DataGridViewCellEventArgs(Me.ColumnIndex, Me.RowIndex))
+                ' Without Alt, Shift or Control, F4 acts as a click on this cell's row and column,
+                ' unless the button is disabled. Space is a click of the base handler, on key up.
+                Case Keys.F4
+                    If Me.ButtonState <> Windows.Forms.VisualStyles.PushButtonState.Disabled Then
+                        Me.RaiseCellClick(New DataGridViewCellEventArgs(Me.ColumnIndex, Me.RowIndex))
+                    End If
             End Select
         End If
 
         ' The base handler still runs for every key, modifiers included.
         MyBase.OnKeyDown(e, rowIndex)
+    End Sub
+
+    Protected Overrides Sub OnKeyUp(ByVal e As System.Windows.Forms.KeyEventArgs, ByVal rowIndex As Integer)
+        '-- A disabled button takes no click from the keyboard
+        If (Me.ButtonState <> Windows.Forms.VisualStyles.PushButtonState.Disabled) Then
+            MyBase.OnKeyUp(e, rowIndex)
+        End If
     End Sub
 
 #End Region 'Override Protected Methods

@@ -145,13 +145,13 @@ Public Class DataGridViewStyles
 
         ' ritorna lo stile con il simbolo della moneta
         Select Case decimalDigit
-            ' The euro sign is literal text. '#' prints no digit for zero, so 0 shows as just €
-            ' with no decimals and as €.00 with two. 1234.5 with two decimals shows €1234.50, with
-            ' no grouping, and negatives get a leading minus.
+            ' The euro sign is literal text. The integer part always has a digit, so 0 shows as €0
+            ' with no decimals and as €0.00 with two, and 0.5 as €0.50. 1234.5 with two decimals
+            ' shows €1234.50, with no grouping, and negatives get a leading minus.
             Case 0 'senza decimali
-                pStyle.Format = "€#"
+                pStyle.Format = "€0"
             Case Else
-                pStyle.Format = "€#." & New String("0", decimalDigit) 'formato numeri
+                pStyle.Format = "€0." & New String("0", decimalDigit) 'formato numeri
         End Select
 
         Return pStyle

@@ -22,7 +22,7 @@ Public Class DataGridViewTextBoxNumericColumn
             Return MyBase.CellTemplate
         End Get
         Set(ByVal value As DataGridViewCell)
-            If Not value Is Nothing AndAlso Not value.GetType().IsAssignableFrom(GetType(DataGridViewTextBoxNumericCell)) Then
+            If Not value Is Nothing AndAlso Not GetType(DataGridViewTextBoxNumericCell).IsAssignableFrom(value.GetType()) Then
                 Throw New InvalidCastException("Must be a DataGridViewTextBoxNumericCell")
             End If
             MyBase.CellTemplate = value
@@ -39,7 +39,9 @@ Public Class DataGridViewTextBoxNumericColumn
     End Property
 
     Public Overrides Function Clone() As Object
-        Return MyBase.Clone
+        Dim column As DataGridViewTextBoxNumericColumn = CType(MyBase.Clone, DataGridViewTextBoxNumericColumn)
+        column.ValidatingType = Me.ValidatingType
+        Return column
     End Function
     ' tipo di dato validato dalle celle della colonna
     Dim _validatingType As Type = GetType(Decimal)

@@ -183,15 +183,15 @@ Public Class TextBoxNumeric
         Dim testoIntero, testoDecimale As String
         Dim ct_leng, cpos As Integer
 
-        ' When the whole text is selected, Delete, Backspace or minus clears it first. A key whose
-        ' code is a character from "0" to "9" also clears it, so the digit replaces the selection.
+        ' When the whole text is selected, Delete, Backspace or minus clears it first. A digit key,
+        ' of the main keyboard or of the keypad, also clears it, so the digit replaces the selection.
         If SelectionLength = Text.Length Then
             Select Case e.KeyCode
                 Case System.Windows.Forms.Keys.Delete, System.Windows.Forms.Keys.Back, System.Windows.Forms.Keys.OemMinus
                     Text = Text.Remove(SelectionStart, SelectionLength)
             End Select
             Dim x As String = Char.ConvertFromUtf32(e.KeyData)
-            If x >= "0" AndAlso x <= "9" Then
+            If (x >= "0" AndAlso x <= "9") OrElse (e.KeyCode >= Keys.NumPad0 AndAlso e.KeyCode <= Keys.NumPad9) Then
                 Text = Text.Remove(SelectionStart, SelectionLength)
             End If
         End If
@@ -235,6 +235,12 @@ Public Class TextBoxNumeric
                     'Se ammesso verifica se è uno separatore delle migliaia
                     If Text.Substring(cpos, 1) = _separatoreMigliaia Then
                         'Se è uno separatore delle migliaia sposta il cursore subito dopo il separatore
+                        Me.SelectionStart += 1
+                        cpos = SelectionStart
+                    End If
+                    'Verifica se è uno separatore decimale
+                    If Text.Substring(cpos, 1) = _separatoreDecimali Then
+                        'Se è uno separatore decimale sposta il cursore subito dopo il separatore
                         Me.SelectionStart += 1
                         cpos = SelectionStart
                     End If
@@ -518,7 +524,7 @@ Public Class TextBoxNumeric
             Text = Text.Substring(1)
         End If
         If Text.StartsWith(_separatoreDecimali) Then
-            Text = "0" & _separatoreDecimali & Text
+            Text = "0" & Text
         End If
         If IsNumeric(Text) Then
             Text = FormatNumber(Text, _numeroDecimali)

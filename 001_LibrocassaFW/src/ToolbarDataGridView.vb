@@ -214,7 +214,7 @@ Public Class ToolbarDataGridView
         If boolNuovaRiga Then
             'deseleziona la riga
             _dataGridViewCollegata.CurrentCell.Selected = False
-            If _dataGridViewCollegata.Rows.Count - 2 > 0 Then
+            If _dataGridViewCollegata.Rows.Count - 2 >= 0 Then
                 _dataGridViewCollegata.CurrentCell = _dataGridViewCollegata( _
                 _dataGridViewCollegata.CurrentCell.ColumnIndex, _dataGridViewCollegata.Rows.Count - 2)
             End If
@@ -248,7 +248,7 @@ Public Class ToolbarDataGridView
         If boolNuovaRiga Then
             'deseleziona la riga
             _dataGridViewCollegata.CurrentCell.Selected = False
-            If _dataGridViewCollegata.Rows.Count - 2 > 0 Then
+            If _dataGridViewCollegata.Rows.Count - 2 >= 0 Then
                 _dataGridViewCollegata.CurrentCell = _dataGridViewCollegata( _
                 _dataGridViewCollegata.CurrentCell.ColumnIndex, _dataGridViewCollegata.Rows.Count - 2)
             End If
@@ -350,6 +350,8 @@ Public Class ToolbarDataGridView
                         Else
                             boolNuovaRiga = False
                         End If
+                    Else
+                        boolNuovaRiga = False
                     End If
                 Else
                     tsControlliDatagridview.Items("tslPosition").Text = String.Format("{0} di {1}", 0, _dataGridViewCollegata.Rows.Count)
