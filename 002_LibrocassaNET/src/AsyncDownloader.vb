@@ -206,6 +206,8 @@ Public Class AsyncDownloader
     End Sub
 
     Private Sub client_DownloadCompleted(sender As Object, e As AsyncCompletedEventArgs)
+        ' The download is over, whatever its end: its web client is released.
+        CType(sender, WebClient).Dispose()
         ' A download that failed is told as interrupted: its file is neither complete nor run.
         If e.Error IsNot Nothing Then downloadState = downloadStates.downloadBloccato
         If downloadState <> downloadStates.downloadBloccato Then
