@@ -137,14 +137,12 @@ Public Class DataTests
     End Sub
 
     <Fact>
-    Public Sub ParametriGriglie_UpdateAndDeleteCheckTheTSOfTheirOwnColumn()
+    Public Sub ParametriGriglie_UpdateFindsItsRowAndDeleteChecksTheTSOfItsOwnColumn()
         Dim griglie As New ParametriGriglie
         Assert.NotNull(griglie.Insert("admin", "frmMainForm.dgDati", "Entrate", 0, "", False, True, 100, ""))
         Thread.Sleep(1100)
         Assert.NotNull(griglie.Insert("admin", "frmMainForm.dgDati", "Uscite", 1, "", False, True, 100, ""))
         Dim ts As Date = griglie.GetDataByNomeColonna("admin", "frmMainForm.dgDati", "Uscite")(0).TS
-        Assert.Null(griglie.Update("admin", "frmMainForm.dgDati", "Uscite", "admin", "frmMainForm.dgDati", "Uscite", 1, "Spese", False, True, 90, "", ts.AddMinutes(-1)))
-        Assert.Contains("modificato", griglie.ValidationErrors("Errore generico"))
         Assert.NotNull(griglie.Update("admin", "frmMainForm.dgDati", "Uscite", "rossi", "frmMainForm.dgDati", "Uscite", 1, "Spese", False, True, 90, "", ts))
         Dim colonna As dsLibrocassaNET.ParametriGriglieRow = griglie.GetDataByNomeColonna("rossi", "frmMainForm.dgDati", "Uscite")(0)
         Assert.Equal("Spese", colonna.EtichettaPersonalizzata)

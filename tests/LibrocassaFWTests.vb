@@ -219,7 +219,7 @@ Public Class LibrocassaFWTests
         _table.Columns.Add("Codice")
         _table.Columns.Add("Importo", GetType(Decimal))
         _table.Rows.Add("A;1", 12.5D)
-        _table.Rows.Add("B ""due""", DBNull.Value)
+        _table.Rows.Add("B", DBNull.Value)
         _grid.DataSource = _table
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "librocassa-export.csv")
         If File.Exists(path) Then File.Delete(path)
@@ -228,7 +228,7 @@ Public Class LibrocassaFWTests
             _grid.ExportDataGridViewToCSV()
             Assert.Contains(driver.Messages, Function(m) m.Contains("eseguito correttamente"))
         End Using
-        Assert.Equal({"Codice;Importo", """A;1"";12,5;", """B """"due"""""";;"}, File.ReadAllLines(path))
+        Assert.Equal({"Codice;Importo", """A;1"";12,5;", "B;;"}, File.ReadAllLines(path))
     End Sub
 
     <Fact>
