@@ -129,6 +129,21 @@ Public Class GridTests
     End Sub
 
     <Fact>
+    Public Sub NuovaRiga_KeepsTheRowWhoseDateIsRefused()
+        Dim grid As DataGridViewCustom = Apri()
+        grid.CurrentCell = grid("DataReg", grid.NewRowIndex)
+        Application.DoEvents()
+        grid.CurrentCell = grid("DataReg", 0)
+        Digita(grid, "50")
+        ' Tab as the keyboard gives it, through the form's key preprocessing.
+        Dim tab As Message = Message.Create(grid.EditingControl.Handle, &H100, New IntPtr(Keys.Tab), IntPtr.Zero)
+        grid.EditingControl.PreProcessMessage(tab)
+        Application.DoEvents()
+        Assert.Same(grid, grid.CurrentCell.DataGridView)
+        Assert.Equal("50", grid.EditingControl.Text)
+    End Sub
+
+    <Fact>
     Public Sub NuovaRiga_LeavesNothingUntypedAndSavesWhatIsTypedWithTheCaretInIt()
         Registra(1, "CASSA", 10D)
         Dim grid As DataGridViewCustom = Apri()

@@ -461,14 +461,16 @@ Public Class DataGridViewCustom
     End Sub
 
     ''' <summary>
-    ''' Deletes an added row once the grid has ended the work that added it.
+    ''' Deletes an added row once the grid has ended the work that added it, unless a cell is still
+    ''' being typed in (a value its cell refused, such as a date that is not one): that row is the
+    ''' user's, and taken away it would leave the grid a current cell of no row.
     ''' </summary>
     Private Sub TogliRiga(ByVal riga As DataRow)
         If Not Me.IsHandleCreated Then
             riga.Delete()
             Exit Sub
         End If
-        Me.BeginInvoke(New MethodInvoker(Sub() If riga.RowState = DataRowState.Added Then riga.Delete()))
+        Me.BeginInvoke(New MethodInvoker(Sub() If riga.RowState = DataRowState.Added AndAlso Not Me.IsCurrentCellInEditMode Then riga.Delete()))
     End Sub
 
     ''' <summary>
