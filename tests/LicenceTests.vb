@@ -93,26 +93,47 @@ Public Class LicenceTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' A web server on this machine, answering each request through rispondi until it is disposed.
+    ''' </summary>
+    Private Shared Function ServerWeb(ByVal prefisso As String, ByVal rispondi As Action(Of HttpListenerContext)) As HttpListener
+        Dim web As New HttpListener
+        web.Prefixes.Add(prefisso)
+        web.Start()
+        Dim servi = Sub()
+                        Try
+                            Do
+                                Dim context As HttpListenerContext = web.GetContext()
+                                rispondi(context)
+                                context.Response.Close()
+                            Loop
+                        Catch ex As HttpListenerException
+                            ' The test is over and closed the listener.
+                        End Try
+                    End Sub
+        Dim server As New Thread(servi) With {.IsBackground = True}
+        server.Start()
+        Return web
+    End Function
+
+    ''' <summary>
+    ''' Runs the program's messages until the condition holds, ten seconds at most.
+    ''' </summary>
+    Private Shared Sub Attendi(ByVal condizione As Func(Of Boolean))
+        Dim limite As Date = Now.AddSeconds(10)
+        Do While Not condizione() AndAlso Now < limite
+            Application.DoEvents()
+            Thread.Sleep(20)
+        Loop
+    End Sub
+
     <Fact>
     Public Sub ScaricaAggiornamenti_DownloadsTheParameterIntoTemp()
-        Using web As New HttpListener
-            web.Prefixes.Add("http://127.0.0.1:8733/")
-            web.Start()
-            Dim contenuto As Byte() = Text.Encoding.ASCII.GetBytes("aggiornamento")
-            Dim servi = Sub()
-                            Try
-                                Do
-                                    Dim context As HttpListenerContext = web.GetContext()
-                                    context.Response.ContentLength64 = contenuto.Length
-                                    context.Response.OutputStream.Write(contenuto, 0, contenuto.Length)
-                                    context.Response.Close()
-                                Loop
-                            Catch ex As HttpListenerException
-                                ' The test is over and closed the listener.
-                            End Try
-                        End Sub
-            Dim server As New Thread(servi) With {.IsBackground = True}
-            server.Start()
+        Dim contenuto As Byte() = Text.Encoding.ASCII.GetBytes("aggiornamento")
+        Using web As HttpListener = ServerWeb("http://127.0.0.1:8733/", Sub(context)
+                                                                            context.Response.ContentLength64 = contenuto.Length
+                                                                            context.Response.OutputStream.Write(contenuto, 0, contenuto.Length)
+                                                                        End Sub)
             Call New Parametri().Salva("UtenteGlobale", "Comando download aggiornamenti", "http://127.0.0.1:8733/setup.exe")
             _form.EseguiComando("Scarica aggiornamenti")
             Dim downloader As AsyncDownloader = Application.OpenForms.OfType(Of AsyncDownloader)().Single()
@@ -123,11 +144,7 @@ Public Class LicenceTests
             AddHandler Application.ThreadException, registra
             Try
                 Campo(Of Button)(downloader, "btnStartDownload").PerformClick()
-                Dim limite As Date = Now.AddSeconds(10)
-                Do While downloader.downloadState <> AsyncDownloader.downloadStates.downloadCompletato AndAlso Now < limite
-                    Application.DoEvents()
-                    Thread.Sleep(20)
-                Loop
+                Attendi(Function() downloader.downloadState = AsyncDownloader.downloadStates.downloadCompletato)
             Finally
                 RemoveHandler Application.ThreadException, registra
             End Try
@@ -138,31 +155,18 @@ Public Class LicenceTests
 
     <Fact>
     Public Sub Download_OfUntoldSizeCompletesAndAFailedOneIsInterrupted()
-        Using web As New HttpListener
-            web.Prefixes.Add("http://127.0.0.1:8734/")
-            web.Start()
-            Dim contenuto As Byte() = Text.Encoding.ASCII.GetBytes("aggiornamento")
-            ' Each file is sent without its size; errore.exe is there when it is looked for, and the
-            ' server fails when it is downloaded.
-            Dim richiesteErrore As Integer = 0
-            Dim servi = Sub()
-                            Try
-                                Do
-                                    Dim context As HttpListenerContext = web.GetContext()
-                                    If context.Request.Url.AbsolutePath.EndsWith("errore.exe") Then richiesteErrore += 1
-                                    If richiesteErrore = 2 Then
-                                        context.Response.StatusCode = 500
-                                    Else
-                                        context.Response.OutputStream.Write(contenuto, 0, contenuto.Length)
-                                    End If
-                                    context.Response.Close()
-                                Loop
-                            Catch ex As HttpListenerException
-                                ' The test is over and closed the listener.
-                            End Try
-                        End Sub
-            Dim server As New Thread(servi) With {.IsBackground = True}
-            server.Start()
+        Dim contenuto As Byte() = Text.Encoding.ASCII.GetBytes("aggiornamento")
+        ' Each file is sent without its size; errore.exe is there when it is looked for, and the
+        ' server fails when it is downloaded.
+        Dim richiesteErrore As Integer = 0
+        Using web As HttpListener = ServerWeb("http://127.0.0.1:8734/", Sub(context)
+                                                                            If context.Request.Url.AbsolutePath.EndsWith("errore.exe") Then richiesteErrore += 1
+                                                                            If richiesteErrore = 2 Then
+                                                                                context.Response.StatusCode = 500
+                                                                            Else
+                                                                                context.Response.OutputStream.Write(contenuto, 0, contenuto.Length)
+                                                                            End If
+                                                                        End Sub)
             Dim errori As New List(Of Exception)
             Dim registra As ThreadExceptionEventHandler = Sub(sender, e) errori.Add(e.Exception)
             AddHandler Application.ThreadException, registra
@@ -172,11 +176,7 @@ Public Class LicenceTests
                         downloader.Show()
                         Dim messaggi As Integer = _driver.Messages.Count
                         Campo(Of Button)(downloader, "btnStartDownload").PerformClick()
-                        Dim limite As Date = Now.AddSeconds(10)
-                        Do While _driver.Messages.Count = messaggi AndAlso Now < limite
-                            Application.DoEvents()
-                            Thread.Sleep(20)
-                        Loop
+                        Attendi(Function() _driver.Messages.Count > messaggi)
                     End Using
                 Next
             Finally
