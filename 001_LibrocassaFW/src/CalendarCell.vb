@@ -489,8 +489,7 @@ Public Class DataGridViewDateTimeCell
     End Property
 
     Public Overrides Function KeyEntersEditMode(ByVal e As KeyEventArgs) As Boolean
-        ' Here a selected row blocks every key, unlike DataGridViewDateCell, and the remembered
-        ' key is left unchanged.
+        ' A selected row blocks every key, and the remembered key is left unchanged.
         If DataGridView.SelectedRows.Count > 0 Then Return False
         Select Case e.KeyCode
             Case Keys.Delete

@@ -584,12 +584,9 @@ Public Class DataGridViewCustom
                 ' varchar(255), " becomes "[A] varchar(255), [B] varchar(255)".
                 Creates(i) = Creates(i).Substring(0, Creates(i).Length - 2)
                 Creates(i) &= ")"
-                Dim cmdCreate As New Data.OleDb.OleDbCommand(Creates(i), conn)
-                Try
+                Using cmdCreate As New Data.OleDb.OleDbCommand(Creates(i), conn)
                     cmdCreate.ExecuteNonQuery()
-                Finally
-                    If cmdCreate IsNot Nothing Then DirectCast(cmdCreate, IDisposable).Dispose()
-                End Try
+                End Using
 
             Next
 
@@ -609,8 +606,7 @@ Public Class DataGridViewCustom
 
             For i = 0 To ds.Tables.Count - 1
                 For j As Integer = 0 To ds.Tables(i).Rows.Count - 1
-                    Dim cmdData As New OleDbCommand(cmds(i), conn)
-                    Try
+                    Using cmdData As New OleDbCommand(cmds(i), conn)
                         Dim k As Integer = 0
                         For k = 0 To ds.Tables(i).Columns.Count - 1
                             ' DBNull.ToString yields an empty string, so null fields become empty
@@ -619,9 +615,7 @@ Public Class DataGridViewCustom
                         Next
                         cmdData.ExecuteNonQuery()
                         cmdData.Parameters.Clear()
-                    Finally
-                        If cmdData IsNot Nothing Then DirectCast(cmdData, IDisposable).Dispose()
-                    End Try
+                    End Using
                 Next
             Next
             conn.Close()
@@ -669,7 +663,7 @@ Public Class DataGridViewCustom
                         For i As Integer = 0 To numCols
                             ' The separator is stripped from captions so the header keeps one
                             ' field per column. Caption defaults to ColumnName.
-                            RighaIntestazione = CStr(RighaIntestazione + (Replace(dt.Columns(i).Caption, FieldSeparatorAsString, "") & IIf(i < numCols, FieldSeparatorAsString, "")))
+                            RighaIntestazione = RighaIntestazione + (Replace(dt.Columns(i).Caption, FieldSeparatorAsString, "") & IIf(i < numCols, FieldSeparatorAsString, ""))
                         Next i
                         objWriter.WriteLine(RighaIntestazione)
 

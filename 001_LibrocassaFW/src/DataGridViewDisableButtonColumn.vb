@@ -10,7 +10,6 @@ Public Class DataGridViewDisableButtonColumn
     ''' New rows clone this template cell, so each row's button disables separately.
     ''' </summary>
     Public Sub New()
-        Dim tmpCell As DataGridViewDisableButtonCell = New DataGridViewDisableButtonCell
-        Me.CellTemplate = tmpCell
+        Me.CellTemplate = New DataGridViewDisableButtonCell
     End Sub
 End Class

@@ -852,11 +852,11 @@ Public Class DataGridViewImageButtonDeleteCell : Inherits DataGridViewImageButto
         ' This stream is never closed here. Image.FromStream requires its stream to stay open
         ' for as long as the image is used. Wrapping the stream in Using, or disposing it
         ' after the load, can make later drawing of the image fail.
-        Dim x As New System.IO.MemoryStream(imgBytes)
+        Dim streamNormal As New System.IO.MemoryStream(imgBytes)
         ' FromStream is the shared Image method reached through Bitmap, and it returns an
         ' Image. It throws ArgumentException when the data is not a recognized image format,
         ' and the disabled and hot images are then not loaded.
-        _buttonImageNormal = Bitmap.FromStream(x)
+        _buttonImageNormal = Bitmap.FromStream(streamNormal)
 
         ' Separate buffer for the disabled image, the same length as the normal one but with
         ' its own data. Changing one state's picture means editing only that state's array.
@@ -1688,12 +1688,13 @@ Public Class DataGridViewImageButtonDeleteCell : Inherits DataGridViewImageButto
 
 
 
-        ' A new stream rather than reusing x, because each image keeps depending on the stream
-        ' it was loaded from. Like x, it must stay open while the disabled image is in use.
-        Dim x1 As New System.IO.MemoryStream(imgByteDis)
+        ' A new stream rather than reusing streamNormal, because each image keeps depending on
+        ' the stream it was loaded from. Like streamNormal, it must stay open while the disabled
+        ' image is in use.
+        Dim streamDisabled As New System.IO.MemoryStream(imgByteDis)
         ' Runs only if the normal image loaded without throwing. A format error in this array
         ' leaves the hot image unassigned as well.
-        _buttonImageDisabled = Bitmap.FromStream(x1)
+        _buttonImageDisabled = Bitmap.FromStream(streamDisabled)
 
         ' Separate buffer for the hot image, the same length as the other two. Edits to the
         ' hover picture belong here only.
@@ -2525,12 +2526,12 @@ Public Class DataGridViewImageButtonDeleteCell : Inherits DataGridViewImageButto
 
 
 
-        ' Third stream, one per image, for the same reason as x and x1. It must stay open
-        ' while the hot image is in use.
-        Dim x2 As New System.IO.MemoryStream(imgByteHot)
+        ' Third stream, one per image, for the same reason as streamNormal and streamDisabled. It
+        ' must stay open while the hot image is in use.
+        Dim streamHot As New System.IO.MemoryStream(imgByteHot)
         ' Last image loaded. It is reached only if both earlier loads succeeded, so a format
         ' error in either earlier array leaves this image unassigned.
-        _buttonImageHot = Bitmap.FromStream(x2)
+        _buttonImageHot = Bitmap.FromStream(streamHot)
     End Sub
 
 End Class

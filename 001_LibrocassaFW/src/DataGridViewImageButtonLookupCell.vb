@@ -24,12 +24,12 @@ Public Class DataGridViewImageButtonLookupCell
     ''' Each call builds new arrays and new Image objects and overwrites the three fields.
     ''' </summary>
     Public Overrides Sub LoadImages()
-        ' New Byte(822 - 1) declares an upper bound, not a count, so this array holds 822 elements
+        ' New Byte(821) declares an upper bound, not a count, so this array holds 822 elements
         ' with indices 0 through 821. The assignments below write every index from 0 to 821. If
         ' the length changes, the bound here and the set of assigned indices must change together.
         ' A longer array would leave extra elements at zero. A shorter one would make the highest
         ' assignments throw IndexOutOfRangeException.
-        Dim _ImageStreamNormal As Byte() = New Byte(822 - 1) {}
+        Dim _ImageStreamNormal As Byte() = New Byte(821) {}
         ' The bytes are written one index at a time in increasing order, and each index gets one
         ' value. The array must hold a complete image stream that Image.FromStream can decode.
         ' Everything up to index 821 is part of that stream. No region here is padding that can be
@@ -859,7 +859,7 @@ Public Class DataGridViewImageButtonLookupCell
         ' This array feeds _buttonImageDisabled. It has the same 822-element size as the normal
         ' array, and every index from 0 to 821 is assigned below. It is built independently of the
         ' normal array. Changing one picture never affects the others.
-        Dim _ImageStreamDisabled As Byte() = New Byte(822 - 1) {}
+        Dim _ImageStreamDisabled As Byte() = New Byte(821) {}
         ' As with the normal array, the values run from index 0 upward and cover the whole array.
         ' The rule for the normal array applies here too: keep the declared length and the last
         ' assigned index in step.
@@ -1688,7 +1688,7 @@ Public Class DataGridViewImageButtonLookupCell
         ' This array feeds _buttonImageHot. It is again 822 elements with indices 0 through 821.
         ' All three arrays are filled before any Image is created. So a wrong value in any array
         ' only shows up when the calls at the end of this method run.
-        Dim _ImageStreamHot As Byte() = New Byte(822 - 1) {}
+        Dim _ImageStreamHot As Byte() = New Byte(821) {}
         ' The values run from index 0 upward and cover the whole array. The length rule from the
         ' other two arrays applies.
         _ImageStreamHot(0) = &H42

@@ -2,8 +2,7 @@ Imports System.Windows.Forms
 Public Class DataGridViewImageButtonSaveColumn
     Inherits DataGridViewButtonColumn
     Public Sub New()
-        Dim tmpCell As DataGridViewImageButtonSaveCell = New DataGridViewImageButtonSaveCell
-        Me.CellTemplate = tmpCell
+        Me.CellTemplate = New DataGridViewImageButtonSaveCell
         ' 22 pixels fit the 16-pixel image drawn 2 pixels inside the button.
         Me.Width = 22
         Me.Resizable = DataGridViewTriState.False

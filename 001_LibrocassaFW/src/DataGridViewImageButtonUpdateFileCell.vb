@@ -18,15 +18,15 @@ Public Class DataGridViewImageButtonUpdateFileCell
     ''' as its array is loaded. If a later array fails to load, the earlier fields already hold
     ''' their new images and the later ones keep whatever they held before.
     ''' </summary>
-    Public Overloads Overrides Sub LoadImages()
+    Public Overrides Sub LoadImages()
         ' New Byte(1077) gives upper bound 1077, so the array has 1078 elements, indices 0 through
         ' 1077, all starting at zero. Every index is set below exactly once. Dropping a line
         ' leaves that element at zero without any error.
-        Dim bitmap As Byte() = New Byte(1077) {}
+        Dim bytesNormal As Byte() = New Byte(1077) {}
         ' Array.SetValue takes the value as Object, so each byte is boxed and then written back.
         ' An index above 1077 throws IndexOutOfRangeException at run time. A constant outside 0 to
         ' 255 inside CByte fails at compile time.
-        With bitmap
+        With bytesNormal
             ' Indices 0 through 53 hold the same values in all three arrays. Only the entries
             ' after them differ between the normal and disabled pictures.
             .SetValue(CByte(66), 0)
@@ -1112,13 +1112,13 @@ Public Class DataGridViewImageButtonUpdateFileCell
         ' its stream for as long as the image is used, and closing it early can make later drawing
         ' fail. If the bytes are not a format GDI+ can read, FromStream throws ArgumentException
         ' and the method stops before the disabled and hot images are set.
-        _buttonImageNormal = Image.FromStream(New IO.MemoryStream(bitmap))
+        _buttonImageNormal = Image.FromStream(New IO.MemoryStream(bytesNormal))
 
-        ' Same length and same layout as bitmap. The first index where the values differ from
-        ' bitmap is 74. After that, some groups of three entries are replaced while their fourth
+        ' Same length and same layout as bytesNormal. The first index where the values differ from
+        ' bytesNormal is 74. After that, some groups of three entries are replaced while their fourth
         ' entry stays 255.
-        Dim bitmap2 As Byte() = New Byte(1077) {}
-        With bitmap2
+        Dim bytesDisabled As Byte() = New Byte(1077) {}
+        With bytesDisabled
             .SetValue(CByte(66), 0)
             .SetValue(CByte(77), 1)
             .SetValue(CByte(54), 2)
@@ -1193,7 +1193,7 @@ Public Class DataGridViewImageButtonUpdateFileCell
             .SetValue(CByte(255), 71)
             .SetValue(CByte(235), 72)
             .SetValue(CByte(255), 73)
-            ' First entries that differ from bitmap at the same indices.
+            ' First entries that differ from bytesNormal at the same indices.
             .SetValue(CByte(127), 74)
             .SetValue(CByte(127), 75)
             .SetValue(CByte(127), 76)
@@ -2202,12 +2202,12 @@ Public Class DataGridViewImageButtonUpdateFileCell
         ' Same stream rule as the normal image: the stream must stay open for the lifetime of
         ' _buttonImageDisabled. Invalid bytes throw ArgumentException here and leave
         ' _buttonImageHot unset by this call.
-        _buttonImageDisabled = Image.FromStream(New IO.MemoryStream(bitmap2))
+        _buttonImageDisabled = Image.FromStream(New IO.MemoryStream(bytesDisabled))
 
-        ' Holds the same value as bitmap at every index, so the hot image matches the normal one.
+        ' Holds the same value as bytesNormal at every index, so the hot image matches the normal one.
         ' The two are separate arrays, so editing one does not carry over to the other.
-        Dim bitmap3 As Byte() = New Byte(1077) {}
-        With bitmap3
+        Dim bytesHot As Byte() = New Byte(1077) {}
+        With bytesHot
             .SetValue(CByte(66), 0)
             .SetValue(CByte(77), 1)
             .SetValue(CByte(54), 2)
@@ -3289,6 +3289,6 @@ Public Class DataGridViewImageButtonUpdateFileCell
         End With
         ' Last assignment of the method. The stream stays open for as long as _buttonImageHot is
         ' used, as with the other two images.
-        _buttonImageHot = Image.FromStream(New IO.MemoryStream(bitmap3))
+        _buttonImageHot = Image.FromStream(New IO.MemoryStream(bytesHot))
     End Sub
 End Class

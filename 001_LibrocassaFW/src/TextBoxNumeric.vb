@@ -343,7 +343,7 @@ Public Class TextBoxNumeric
                 End If
                 e.SuppressKeyPress = True
                 e.Handled = True
-            Case 48 To 57, 96 To 105  ' Accetta i Numeri 
+            Case Keys.D0 To Keys.D9, Keys.NumPad0 To Keys.NumPad9  ' Accetta i Numeri 
                 Dim old_text As String = Text
                 Dim old_pos, number As Integer
                 old_pos = cpos
@@ -351,7 +351,7 @@ Public Class TextBoxNumeric
                 Select Case e.KeyCode
 
                     'Otteniamo il code del tasto
-                    Case 96 To 105
+                    Case Keys.NumPad0 To Keys.NumPad9
                         ' Numeric keypad codes 96 to 105 minus 48 give 48 to 57, the character
                         ' codes of "0" to "9", so Chr(number) yields the digit. For example,
                         ' NumPad7 = 103 gives 55, which is "7".
@@ -398,7 +398,7 @@ Public Class TextBoxNumeric
                 ' len = 2, and the result is "12" & "," & "34" = "12,34".
                 len = Text.LastIndexOf(_separatoreDecimali)
                 If len > 0 Then
-                    Text = (Mid(Text, 1, len) & _separatoreDecimali & Mid(Text, len + 2, CType(NumeroDecimali, Integer)))
+                    Text = (Mid(Text, 1, len) & _separatoreDecimali & Mid(Text, len + 2, NumeroDecimali))
                 End If
 
                 If IsNumeric(Text) Then
