@@ -99,12 +99,12 @@ Public Class FlussiCassa
 
         dt.AddFlussiCassaRow(dr)
         Try
-            Dim IIDUpdated As Integer
-            IIDUpdated = Me.Adapter.InsertCustom(ID, DataReg, Sottoconto, Operazione, Entrate, Uscite, NumeroDoc, DataDoc, Imponibile, CodiceIVA, Contropartita, Utente, dr.TS)
+            Dim rowsAffected As Integer
+            rowsAffected = Me.Adapter.InsertCustom(ID, DataReg, Sottoconto, Operazione, Entrate, Uscite, NumeroDoc, DataDoc, Imponibile, CodiceIVA, Contropartita, Utente, dr.TS)
 
             ' Only exactly one affected row counts as success. Any other count returns Nothing
             ' without adding an error.
-            If (IIDUpdated = 1) Then
+            If (rowsAffected = 1) Then
                 Return dt
             Else
                 Return Nothing
@@ -176,10 +176,10 @@ Public Class FlussiCassa
 
         Try
 
-            Dim IIDUpdated As Integer
-            IIDUpdated = Adapter.UpdateCustom(ID, DataReg, Sottoconto, Operazione, Entrate, Uscite, NumeroDoc, DataDoc, Imponibile, CodiceIVA, Contropartita, Utente, nowTS, OriginalID)
+            Dim rowsAffected As Integer
+            rowsAffected = Adapter.UpdateCustom(ID, DataReg, Sottoconto, Operazione, Entrate, Uscite, NumeroDoc, DataDoc, Imponibile, CodiceIVA, Contropartita, Utente, nowTS, OriginalID)
 
-            If (IIDUpdated = 1) Then
+            If (rowsAffected = 1) Then
                 Return dt
             Else
                 Return Nothing

@@ -123,11 +123,11 @@ Public Class frmAnteprimaDiStampa
         Utilities.CursoreClessidra()
 
         'DataSource principale
-        Dim myCompetenzeResidue As New dsLibrocassaNET.StampaFlussiCassaDataTable
+        Dim dtStampaFlussiCassa As New dsLibrocassaNET.StampaFlussiCassaDataTable
         Dim taStampaFlussiCassa As New LibrocassaNET.dsLibrocassaNETTableAdapters.StampaFlussiCassaTableAdapter
         ' The end date goes before the start date in this call; keep the order in step with the
         ' adapter's Fill parameters.
-        taStampaFlussiCassa.Fill(myCompetenzeResidue, aData, daData)
+        taStampaFlussiCassa.Fill(dtStampaFlussiCassa, aData, daData)
 
         'Definisce il DataSource per il Report
         Dim myDataSource As New Microsoft.Reporting.WinForms.ReportDataSource()
@@ -135,7 +135,7 @@ Public Class frmAnteprimaDiStampa
         ' appends to the data sources already on the LocalReport, including the one set up in the
         ' designer.
         myDataSource.Name = "dsLibrocassaNET_StampaFlussiCassa"
-        myDataSource.Value = myCompetenzeResidue
+        myDataSource.Value = dtStampaFlussiCassa
 
         'Definisce il Report
         With rvAnteprima.LocalReport

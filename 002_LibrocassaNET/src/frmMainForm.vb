@@ -981,13 +981,13 @@ Public Class frmMainForm
         ' Scarico l'ultimo aggiornamento disponibile (Ammyy)
         Utilities.CursoreClessidra()
         Dim pathAndFile As String = Utilities.PathCombine(outputFolderName, System.IO.Path.GetFileName(outputFileName))
-        Dim downloadState As AsyncDownloader = New AsyncDownloader(outputFileName, pathAndFile, True, True, True, False, Me, "Download software teleassistenza Ammyy", "", False)
+        Dim asd As AsyncDownloader = New AsyncDownloader(outputFileName, pathAndFile, True, True, True, False, Me, "Download software teleassistenza Ammyy", "", False)
         Utilities.CursoreDefault()
 
         ' Questo metodo è utile nel caso in cui la form Main deve eventualmente essere chiusa caso di download
         ' di un aggiornamento, non verrà possibile azionare nuovamente download asyncrono
-        downloadState.ShowDialog()
-        downloadState.Dispose()
+        asd.ShowDialog()
+        asd.Dispose()
 
 
     End Sub
@@ -1061,13 +1061,13 @@ Public Class frmMainForm
         For Each currentRow In Me.managerDataGridViewDati.DataTableCollegata.Rows
             Select Case currentRow.RowState
                 Case DataRowState.Added, DataRowState.Modified, DataRowState.Unchanged
-                    Dim riservaData As Object = Utilities.CheckDBNull(currentRow.Item("DataReg"), Utilities.enumObjectType.DateTimeType)
+                    Dim dataRegistrazione As Object = Utilities.CheckDBNull(currentRow.Item("DataReg"), Utilities.enumObjectType.DateTimeType)
 
-                    If (riservaData = Nothing) Then
+                    If (dataRegistrazione = Nothing) Then
                         Continue For
                     End If
 
-                    If (riservaData <= DtaDaAnnoPrecedente) Then
+                    If (dataRegistrazione <= DtaDaAnnoPrecedente) Then
 
                         ' DAL 2010 ===> In DtaDaAnnoPrecedente è sottratto un giorno, quindi se il DB è in anticipo su questo periodo, rientro nel ramo del IF
                         ' Una riga già salvata è compresa nei totali precedenti letti dal DB.
@@ -1078,7 +1078,7 @@ Public Class frmMainForm
                     Else
 
                         ' DAL 2008 ==> Il DB è in ritardo, rientro qui. (DtaDaMeseCorrente - DtaAMeseCorrente)
-                        If riservaData >= DtaDaMeseCorrente AndAlso riservaData <= DtaAMeseCorrente Then
+                        If dataRegistrazione >= DtaDaMeseCorrente AndAlso dataRegistrazione <= DtaAMeseCorrente Then
                             EntrateMese = EntrateMese + Utilities.CheckDBNull(currentRow.Item("Entrate"), Utilities.enumObjectType.DecimalType)
                             UsciteMese = UsciteMese + Utilities.CheckDBNull(currentRow.Item("Uscite"), Utilities.enumObjectType.DecimalType)
                         End If

@@ -313,18 +313,18 @@ Public Class frmParametriGrid
             ' both must be the same table. Going through DataBoundItem is needed because the view
             ' is sorted by Posizione, so grid row order is not table row order.
             Dim indiceDatatable As Integer = CType(dgDati.DataSource, DataTable).Rows.IndexOf(CType(drw.DataBoundItem, DataRowView).Row)
-            Dim aliq As Integer = Me.managerDataGridViewDati.DataTableCollegata.Rows(indiceDatatable).Item("Posizione")
+            Dim posizione As Integer = Me.managerDataGridViewDati.DataTableCollegata.Rows(indiceDatatable).Item("Posizione")
 
             ' Position 0 is already first, so there is nothing to move up.
-            If aliq = 0 Then Exit Sub
+            If posizione = 0 Then Exit Sub
 
             Dim dr1 As DataRow = Me.managerDataGridViewDati.DataTableCollegata.Rows(indiceDatatable)
             ' Moving up swaps Posizione with the row one place above. For example, the row at 3
-            ' takes 2 and the row at 2 takes 3. If no row holds aliq - 1, nothing moves.
-            Dim dr2 As DataRow() = Me.managerDataGridViewDati.DataTableCollegata.Select("Posizione = " & CStr(aliq - 1))
+            ' takes 2 and the row at 2 takes 3. If no row holds posizione - 1, nothing moves.
+            Dim dr2 As DataRow() = Me.managerDataGridViewDati.DataTableCollegata.Select("Posizione = " & CStr(posizione - 1))
             If dr2.Count > 0 Then
-                dr2(0).Item("Posizione") = aliq
-                dr1.Item("Posizione") = aliq - 1
+                dr2(0).Item("Posizione") = posizione
+                dr1.Item("Posizione") = posizione - 1
                 ' Setting Sort again re-sorts the view after the swap, so the moved row shows in
                 ' its new place.
                 Me.managerDataGridViewDati.DataTableCollegata.DefaultView.Sort = "Posizione ASC"
@@ -343,18 +343,18 @@ Public Class frmParametriGrid
         Else
             Dim drw As DataGridViewRow = dgDati.CurrentRow
             Dim indiceDatatable As Integer = CType(dgDati.DataSource, DataTable).Rows.IndexOf(CType(drw.DataBoundItem, DataRowView).Row)
-            Dim aliq As Integer = Me.managerDataGridViewDati.DataTableCollegata.Rows(indiceDatatable).Item("Posizione")
+            Dim posizione As Integer = Me.managerDataGridViewDati.DataTableCollegata.Rows(indiceDatatable).Item("Posizione")
 
 
             ' The last place is Count - 1 because positions come from DisplayIndex, which numbers
             ' the source columns 0 to Count - 1 without gaps.
-            If aliq = Me.managerDataGridViewDati.DataTableCollegata.Rows.Count - 1 Then Exit Sub
+            If posizione = Me.managerDataGridViewDati.DataTableCollegata.Rows.Count - 1 Then Exit Sub
 
             Dim dr1 As DataRow = Me.managerDataGridViewDati.DataTableCollegata.Rows(indiceDatatable)
-            Dim dr2 As DataRow() = Me.managerDataGridViewDati.DataTableCollegata.Select("Posizione = " & CStr(aliq + 1))
+            Dim dr2 As DataRow() = Me.managerDataGridViewDati.DataTableCollegata.Select("Posizione = " & CStr(posizione + 1))
             If dr2.Count > 0 Then
-                dr2(0).Item("Posizione") = aliq
-                dr1.Item("Posizione") = aliq + 1
+                dr2(0).Item("Posizione") = posizione
+                dr1.Item("Posizione") = posizione + 1
                 Me.managerDataGridViewDati.DataTableCollegata.DefaultView.Sort = "Posizione ASC"
             End If
 
