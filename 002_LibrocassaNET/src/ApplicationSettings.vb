@@ -21,7 +21,6 @@ Public Class ApplicationSettings
         If appSettingsChanged Then
             Dim sm As XmlSerializer = Nothing
             Dim writer As TextWriter = Nothing
-            sm = Nothing
             Try
                 sm = New XmlSerializer(GetType(ApplicationSettings))
                 writer = New StreamWriter(".\SpecialSettings.config", False)
@@ -43,7 +42,6 @@ Public Class ApplicationSettings
         Dim xsSettings As XmlSerializer = Nothing
         Dim fs As FileStream = Nothing
         Dim loadOk As Boolean = False
-        xsSettings = Nothing
         Try
             xsSettings = New XmlSerializer(GetType(ApplicationSettings))
             Dim fi As New FileInfo(".\SpecialSettings.config")

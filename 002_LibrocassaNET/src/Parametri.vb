@@ -151,10 +151,8 @@ Partial Public Class Parametri
         End If
     End Sub
     Public Function ExistsParametro(ByVal Utente As String, ByRef Parametro As String) As Boolean
-        Dim ret1 = 0
-        Dim ret2 = Adapter.ScalarQueryExistsParametro(Utente, Parametro)
         ' True when the count returned by the query is above zero.
-        If (ret2 > ret1) Then Return True
+        If (Adapter.ScalarQueryExistsParametro(Utente, Parametro) > 0) Then Return True
         Return False
     End Function
     Public Function GetValore(ByVal utente As String, ByVal parametro As String, Optional ByVal valoreDefault As String = "") As String
@@ -337,8 +335,7 @@ Partial Public Class Parametri
     End Function
 
     Public Function GetTS(ByVal utente As String, ByVal parametro As String) As Date
-        Dim value = Adapter.ScalarQueryGetTS(utente, parametro)
-        Return value
+        Return Adapter.ScalarQueryGetTS(utente, parametro)
     End Function
     ''' <summary>
     ''' Prende e riserva il valore (così nessuno lo può prendere) 

@@ -139,8 +139,7 @@ Public Class Sottoconti
     End Sub
 
     Public Function ExistsSottoconto(ByVal Sottoconto As String) As Boolean
-        Dim c As Integer = 0
-        Dim myExists As Nullable(Of Boolean) = (Adapter.ScalarQueryExistsSottoconto(Sottoconto) > c)
+        Dim myExists As Nullable(Of Boolean) = (Adapter.ScalarQueryExistsSottoconto(Sottoconto) > 0)
         If myExists = True Then
             Return True
         Else

@@ -33,8 +33,6 @@ Public Class TransactionHelper
 	''' <returns>Returns a Transaction</returns>
 	Public Function BeginTransaction(ByVal tableAdapter As Object, ByVal isolationLevel As IsolationLevel) As OleDbTransaction
 
-		Dim ta As Type = tableAdapter.GetType()
-
 		Dim transaction As OleDbTransaction = Nothing
 
 		Dim connection As OleDbConnection = Me.GetConnection(tableAdapter)

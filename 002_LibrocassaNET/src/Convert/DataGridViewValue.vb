@@ -17,7 +17,7 @@ Public Class DataGridViewValue
             If IsDBNull(cell.Value) Then
                 cell.Value = ""
             End If
-            Return CType(cell.Value.ToString, String)
+            Return cell.Value.ToString
         ElseIf cell.ValueType Is Type.GetType("System.Char") Then
             If IsDBNull(cell.Value) Then
                 cell.Value = ""
