@@ -251,7 +251,7 @@ Public Class AsyncDownloader
 
     Public Sub New(nomeFileRemoto As String, _
                    nomeFileLocale As String, _
-                   overrideFileLocale As String, _
+                   overrideFileLocale As Boolean, _
                    autoStart As Boolean, _
                      autoRun As Boolean, _
                    closeApplicationBeforeStart As Boolean, _
