@@ -214,6 +214,36 @@ Public Class LibrocassaFWTests
         Assert.Equal(0, _grid.CurrentCell.RowIndex)
     End Sub
 
+    Private Class TestToolStrip
+        Inherits ToolStripEx
+        Public Sub Click(ByVal item As ToolStripItem)
+            Dim e As New MouseEventArgs(MouseButtons.Left, 1, item.Bounds.X + item.Width \ 2, item.Bounds.Y + item.Height \ 2, 0)
+            OnMouseDown(e)
+            OnMouseUp(e)
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub ToolStripEx_ClicksAButtonOfAWindowThatHasNotTheFocus()
+        Dim strip As New TestToolStrip
+        Dim button As New ToolStripButton("Stampa")
+        strip.Items.Add(button)
+        _form.Controls.Add(strip)
+        Dim clicks As Integer = 0
+        AddHandler button.Click, Sub(sender, e) clicks += 1
+        Using other As New Form
+            Dim box As New TextBox
+            other.Controls.Add(box)
+            other.Show()
+            box.Focus()
+            Application.DoEvents()
+            Assert.False(_form.ContainsFocus)
+
+            strip.Click(button)
+        End Using
+        Assert.Equal(1, clicks)
+    End Sub
+
     <Fact>
     Public Sub ExportToCSV_WritesHeaderAndRows()
         _table.Columns.Add("Codice")

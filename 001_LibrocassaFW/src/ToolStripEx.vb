@@ -45,6 +45,13 @@ Public Class ToolStripEx
         MyBase.OnMouseMove(mea)
     End Sub
 
+    ' Mono's ToolStrip presses the button that the last mouse move reached (.NET the one under the
+    ' mouse), so a move held back above is passed on before the press.
+    Protected Overrides Sub OnMouseDown(ByVal mea As MouseEventArgs)
+        If _suppressHighlighting AndAlso FindForm() IsNot Nothing AndAlso Not FindForm().ContainsFocus Then MyBase.OnMouseMove(mea)
+        MyBase.OnMouseDown(mea)
+    End Sub
+
     Protected Overrides Sub WndProc(ByRef m As Message)
         MyBase.WndProc(m)
         If _clickThrough AndAlso m.Msg = WM_MOUSEACTIVATE AndAlso m.Result = New IntPtr(MA_ACTIVATEANDEAT) Then
