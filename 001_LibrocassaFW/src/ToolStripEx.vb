@@ -40,15 +40,22 @@ Public Class ToolStripEx
         End Set
     End Property
 
+    ''' <summary>
+    ''' True while the mouse moves are held back: SuppressHighlighting and a window that is not active.
+    ''' </summary>
+    Private Function MovesHeldBack() As Boolean
+        Return _suppressHighlighting AndAlso FindForm() IsNot Nothing AndAlso Not FindForm().ContainsFocus
+    End Function
+
     Protected Overrides Sub OnMouseMove(ByVal mea As MouseEventArgs)
-        If _suppressHighlighting AndAlso FindForm() IsNot Nothing AndAlso Not FindForm().ContainsFocus Then Exit Sub
+        If MovesHeldBack() Then Exit Sub
         MyBase.OnMouseMove(mea)
     End Sub
 
     ' Mono's ToolStrip presses the button that the last mouse move reached (.NET the one under the
     ' mouse), so a move held back above is passed on before the press.
     Protected Overrides Sub OnMouseDown(ByVal mea As MouseEventArgs)
-        If _suppressHighlighting AndAlso FindForm() IsNot Nothing AndAlso Not FindForm().ContainsFocus Then MyBase.OnMouseMove(mea)
+        If MovesHeldBack() Then MyBase.OnMouseMove(mea)
         MyBase.OnMouseDown(mea)
     End Sub
 
